@@ -6,14 +6,24 @@ Namespace Infragistics.Win.Misc
 
     Public Enum GroupBoxViewStyle
         [Default]
+        Office2003
         Office2007
     End Enum
 
+    Public Enum GroupBoxBorderStyle
+        [Default]
+        RoundedSolidVertical1
+    End Enum
+
+    ''' <summary>A group box; its Text is its header.</summary>
     Public Class UltraGroupBox
-        Inherits Panel
+        Inherits GroupBox
         Implements ISupportInitialize
 
         Public Property ViewStyle As GroupBoxViewStyle
+        Public Property BorderStyle As GroupBoxBorderStyle
+        Public Property Appearance As Appearance
+        Public Property HeaderAppearance As Appearance
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub

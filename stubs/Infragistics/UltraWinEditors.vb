@@ -30,6 +30,9 @@ Namespace Infragistics.Win.UltraWinEditors
 
     Public Class UltraCheckEditor
         Inherits CheckBox
+
+        Public Shadows Property Appearance As Appearance
+        Public Property BackColorInternal As Color
     End Class
 
     ''' <summary>A drop-down list that shows DisplayMember and keeps ValueMember of its DataSource.</summary>

@@ -38,6 +38,12 @@ Namespace Infragistics.Win.UltraWinGrid
         RowSelect
     End Enum
 
+    Public Enum SelectType
+        [Default]
+        None
+        [Single]
+    End Enum
+
     Public Class UltraGrid
         Inherits UserControl
         Implements ISupportInitialize
@@ -341,10 +347,29 @@ Namespace Infragistics.Win.UltraWinGrid
     Public Class UltraGridLayout
         Private ReadOnly oBands As New BandsCollection
         Private ReadOnly oOverride As New UltraGridOverride
+        Private ReadOnly oBandsSerializer As New BandsSerializer(oBands)
 
         Public Sub New()
             oBands.Add(New UltraGridBand)
         End Sub
+
+        ''' <summary>Takes the band the designer made as the grid's band.</summary>
+        Public ReadOnly Property BandsSerializer As BandsSerializer
+            Get
+                Return oBandsSerializer
+            End Get
+        End Property
+
+        Public Property AddNewBox As New AddNewBox
+        Public Property GroupByBox As New GroupByBox
+        Public Property Appearance As Appearance
+        Public Property CaptionAppearance As Appearance
+        Public Property CaptionVisible As DefaultableBoolean
+        Public Property FixedHeaderOffImage As Image
+        Public Property FixedHeaderOnImage As Image
+        Public Property FixedRowOffImage As Image
+        Public Property FixedRowOnImage As Image
+        Public Property ScrollBarLook As UltraWinScrollBar.ScrollBarLook
 
         Public ReadOnly Property Bands As BandsCollection
             Get
@@ -364,6 +389,57 @@ Namespace Infragistics.Win.UltraWinGrid
     Public Class UltraGridOverride
         Public Property AllowAddNew As AllowAddNew
         Public Property CellClickAction As CellClickAction
+        Public Property AllowDelete As DefaultableBoolean
+        Public Property AllowUpdate As DefaultableBoolean
+        Public Property BorderStyleCell As UIElementBorderStyle
+        Public Property BorderStyleHeader As UIElementBorderStyle
+        Public Property BorderStyleRow As UIElementBorderStyle
+        Public Property ButtonStyle As UIElementButtonStyle
+        Public Property HeaderStyle As HeaderStyle
+        Public Property RowSelectors As DefaultableBoolean
+        Public Property SelectTypeCell As SelectType
+        Public Property SelectTypeCol As SelectType
+        Public Property SelectTypeRow As SelectType
+        Public Property ActiveRowAppearance As Appearance
+        Public Property CardAreaAppearance As Appearance
+        Public Property CellAppearance As Appearance
+        Public Property CellButtonAppearance As Appearance
+        Public Property FilterCellAppearance As Appearance
+        Public Property FilterClearButtonAppearance As Appearance
+        Public Property FilterRowPromptAppearance As Appearance
+        Public Property HeaderAppearance As Appearance
+        Public Property RowAlternateAppearance As Appearance
+        Public Property RowAppearance As Appearance
+        Public Property RowSelectorAppearance As Appearance
+        Public Property SelectedCellAppearance As Appearance
+        Public Property SelectedRowAppearance As Appearance
+    End Class
+
+    Public Class AddNewBox
+        Public Property Appearance As Appearance
+        Public Property ButtonAppearance As Appearance
+        Public Property BorderStyle As UIElementBorderStyle
+        Public Property ButtonConnectorColor As Color
+        Public Property ButtonStyle As UIElementButtonStyle
+        Public Property Hidden As Boolean = True
+        Public Property Prompt As String
+    End Class
+
+    Public Class GroupByBox
+        Public Property Appearance As Appearance
+        Public Property ButtonBorderStyle As UIElementBorderStyle
+    End Class
+
+    Public Class BandsSerializer
+        Private ReadOnly oBands As BandsCollection
+
+        Friend Sub New(ByVal Bands As BandsCollection)
+            oBands = Bands
+        End Sub
+
+        Public Sub Add(ByVal Band As UltraGridBand)
+            oBands(0) = Band
+        End Sub
     End Class
 
     Public Class BandsCollection
@@ -373,6 +449,21 @@ Namespace Infragistics.Win.UltraWinGrid
     Public Class UltraGridBand
         Private ReadOnly oColumns As New ColumnsCollection
         Private ReadOnly oOverride As New UltraGridOverride
+        Private ReadOnly oHeader As New ColumnHeader
+
+        Public Sub New()
+        End Sub
+
+        Public Sub New(ByVal Key As String, ByVal ParentIndex As Integer)
+        End Sub
+
+        Public ReadOnly Property Header As ColumnHeader
+            Get
+                Return oHeader
+            End Get
+        End Property
+
+        Public Property GroupHeadersVisible As Boolean
 
         Public ReadOnly Property Columns As ColumnsCollection
             Get
