@@ -170,22 +170,20 @@ Namespace Microsoft.Office.Interop.Outlook
             End Get
         End Property
 
-        ''' <summary>A new mail to the sender, "RE: " and the subject, quoting this mail under a head.</summary>
+        ''' <summary>
+        ''' A new mail to the sender with "RE: " and the subject: the mail's own HTML with a quote
+        ''' header at the start of its body, or, for a body without a head, the body under a new head.
+        ''' </summary>
         Public Function Reply() As MailItem
             Dim sBody As String = Me.HTMLBody
+            Dim sQuote As String = "<P>&nbsp;</P><HR><B>From:</B> " & Me.SenderEmailAddress & "<BR><B>Subject:</B> " & Me.Subject & "<BR><BR>"
             Dim nBodyStart As Integer = sBody.IndexOf("<body", StringComparison.OrdinalIgnoreCase)
-            If nBodyStart >= 0 Then
-                nBodyStart = sBody.IndexOf(">"c, nBodyStart) + 1
-                Dim nBodyEnd As Integer = sBody.IndexOf("</body>", nBodyStart, StringComparison.OrdinalIgnoreCase)
-                sBody = sBody.Substring(nBodyStart, If(nBodyEnd < 0, sBody.Length, nBodyEnd) - nBodyStart)
+            If nBodyStart >= 0 AndAlso sBody.IndexOf("</head>", StringComparison.OrdinalIgnoreCase) >= 0 Then
+                sBody = sBody.Insert(sBody.IndexOf(">"c, nBodyStart) + 1, sQuote)
+            Else
+                sBody = "<HTML><HEAD><META content=""text/html; charset=utf-8""></HEAD><BODY>" & sQuote & sBody & "</BODY></HTML>"
             End If
-            Return New MailItem With {
-                .Session = Me.Session,
-                .To = Me.SenderEmailAddress,
-                .Subject = "RE: " & Me.Subject,
-                .HTMLBody = "<HTML><HEAD><META content=""text/html; charset=utf-8""></HEAD><BODY><P>&nbsp;</P><HR>" &
-                            "<B>From:</B> " & Me.SenderEmailAddress & "<BR><B>Subject:</B> " & Me.Subject & "<BR><BR>" &
-                            sBody & "</BODY></HTML>"}
+            Return New MailItem With {.Session = Me.Session, .To = Me.SenderEmailAddress, .Subject = "RE: " & Me.Subject, .HTMLBody = sBody}
         End Function
 
         Public Sub Save()

@@ -12,7 +12,7 @@ Friend Module Harness
         Dim sDir As String = Path.Combine(Path.GetTempPath(), "mr-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Path.Combine(sDir, "Mails"))
         File.WriteAllText(Path.Combine(sDir, "Mails", "1.txt"), "From: ann@example.com" & vbLf & "Subject: First" & vbLf & vbLf & "<html><head></head><body><p>one</p></body></html>")
-        File.WriteAllText(Path.Combine(sDir, "Mails", "2.txt"), "From: ben@example.com" & vbLf & "Subject: Second" & vbLf & vbLf & "<html><head></head><body><p>two</p></body></html>")
+        File.WriteAllText(Path.Combine(sDir, "Mails", "2.txt"), "From: ben@example.com" & vbLf & "Subject: Second" & vbLf & vbLf & "<HTML><HEAD></HEAD><BODY><P>two</P></BODY></HTML>")
         File.WriteAllText(Path.Combine(sDir, "Mails", "3.txt"), "From: cy@example.com" & vbLf & "Subject: Third" & vbLf & vbLf & "<p>three</p>")
         ' The add-in's own folder, as modMain keeps it beside the assembly.
         MassResponder.modMain.sAppPath = sDir
@@ -39,6 +39,24 @@ Friend Module Harness
         frmHost.Show()
         Application.DoEvents()
         Return frmHost
+    End Function
+
+    ''' <summary>The items of the toolbars the host window shows.</summary>
+    Public Function ToolbarItems(ByVal Host As HostForm) As List(Of ToolStripItem)
+        Dim oItems As New List(Of ToolStripItem)
+        For Each pnlBars As FlowLayoutPanel In Host.Controls.OfType(Of FlowLayoutPanel)()
+            For Each tsBar As ToolStrip In pnlBars.Controls
+                oItems.AddRange(tsBar.Items.Cast(Of ToolStripItem))
+            Next
+        Next
+        Return oItems
+    End Function
+
+    ''' <summary>The replies written to the add-in folder's Sent folder, oldest first.</summary>
+    Public Function SentMails(ByVal AddinDir As String) As String()
+        Dim sSent As String = Path.Combine(AddinDir, "Sent")
+        If Not Directory.Exists(sSent) Then Return New String() {}
+        Return Directory.GetFiles(sSent).OrderBy(Function(f) f).Select(Function(f) File.ReadAllText(f)).ToArray()
     End Function
 
     Public Function Bar(ByVal Host As HostForm, ByVal Name As String) As Microsoft.Office.Core.CommandBar
