@@ -1,3 +1,5 @@
+Imports System.Net
+Imports System.Net.Sockets
 Imports System.Reflection
 Imports GC.ConnectWise.FastActivities
 
@@ -100,6 +102,16 @@ Friend Module Harness
 
     Public Function GridView(ByVal Grid As Control) As DataGridView
         Return Grid.Controls.OfType(Of DataGridView)().Single()
+    End Function
+
+    ''' <summary>Starts the integration service stand-in on a free localhost port, serving DataFile.</summary>
+    Public Function StartService(ByVal DataFile As String) As HttpListener
+        ' Port 0 lets the system pick a free port.
+        Dim oProbe As New TcpListener(Dns.GetHostAddresses("localhost")(0), 0)
+        oProbe.Start()
+        Dim nPort As Integer = CType(oProbe.LocalEndpoint, IPEndPoint).Port
+        oProbe.Stop()
+        Return IntegrationService.modService.Start(nPort, DataFile)
     End Function
 
     Public Function ReadConfig(ByVal AppDir As String) As DataSet
