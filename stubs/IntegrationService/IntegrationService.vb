@@ -4,6 +4,7 @@
 '   <Service>
 '     <Login><CompanyName/><IntegrationLoginId/><IntegrationPassword/></Login>  the one login it accepts
 '     <Company><CompanyId/><CompanyName/></Company>  its partner companies, as many as it holds
+'     <Activity>...</Activity>  the activities added to it, written here as they come
 '   </Service>
 ' Start: IntegrationService.exe port datafile (serves http://localhost:port/ until stopped).
 Public Module modService
@@ -89,6 +90,16 @@ Public Module modService
                 ' The one Companies element becomes a table of its own in the client's DataSet,
                 ' which gives each Company row the Companies_Id column the client expects.
                 Return New XElement("FindPartnerCompaniesActionResult", New XElement("Companies", oData.Elements("Company"))).ToString()
+            Case "AddActivityAction"
+                ' Activities are taken only for companies the service holds.
+                Dim sCompanyId As String = CStr(oAction.Element("CompanyId"))
+                If Not oData.Elements("Company").Any(Function(oCompany) CStr(oCompany.Element("CompanyId")) = sCompanyId) Then
+                    Throw New Exception("Unknown company " & sCompanyId)
+                End If
+                Dim oActivity As New XElement("Activity", From sField In New String() {"Subject", "Notes", "DueDate", "CompanyId", "MemberId"} Select oAction.Element(sField))
+                oData.Add(oActivity)
+                oData.Save(sDataFile)
+                Return New XElement("AddActivityActionResult", oActivity).ToString()
             Case Else
                 Throw New Exception("Unknown action " & oAction.Name.LocalName)
         End Select

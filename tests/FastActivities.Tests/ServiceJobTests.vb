@@ -29,8 +29,15 @@ Public Class ServiceJobTests
         Return "<Settings><Configuration><Url>" & oService.Prefixes.First() & "integration_io.asmx</Url><UserName>u</UserName>" &
                "<Password>" & Password & "</Password><Database>db</Database><LogLevel>20</LogLevel><AutoHide>False</AutoHide>" &
                "<LastUsedCompany /><LastUsedMember /><LastUsedDate />" &
+               "<Company><CompanyId>a1</CompanyId><CompanyName>Acme</CompanyName></Company>" &
                "<Company><CompanyId>z9</CompanyId><CompanyName>Zeta</CompanyName></Company>" &
                "<Member><MemberId>bo</MemberId><MemberName>Bob</MemberName></Member></Configuration></Settings>"
+    End Function
+
+    Private Function ReadData() As DataSet
+        Dim oData As New DataSet
+        oData.ReadXml(sDataFile)
+        Return oData
     End Function
 
     <Fact>
@@ -56,6 +63,53 @@ Public Class ServiceJobTests
         RunMain(Sub() ClickMenu("Sync Companies"))
         Assert.Equal(sConfig, File.ReadAllText(Path.Combine(sDir, "config.xml")))
         Assert.Contains("Login refused", File.ReadAllText(Path.Combine(sDir, "log.txt")))
+    End Sub
+
+    <Fact>
+    Public Sub Add_SendsTheActivityKeepsItsValuesAsLastUsedAndClearsTheForm()
+        Dim sDir As String = NewAppDir(ConfigWith("p"))
+        Dim oMessages As List(Of String) = Nothing
+        RunMain(Sub()
+                    ClickTray(MouseButtons.Left)
+                    Dim oForm As frmMain = Global.GC.ConnectWise.FastActivities.My.MyProject.Forms.frmMain
+                    oForm.ucmbCompany.Text = "Acme"
+                    oForm.ucmbAssignTo.Text = "Bob"
+                    oForm.utxtSubject.Text = "Call back"
+                    oForm.rtxtNotes.Text = "line one" & vbLf & "line two"
+                    oForm.udtDueDate.Value = New Date(2027, 5, 6)
+                    oForm.uChkEditor.Checked = True
+                    oMessages = AnswerMessageBox(DialogResult.OK)
+                    oForm.ubtnAdd.PerformClick()
+                    Assert.False(oForm.Visible)
+                    Assert.Equal("", oForm.utxtSubject.Text)
+                    Assert.Equal("", oForm.rtxtNotes.Text)
+                End Sub)
+        Assert.Equal(New String() {"Activity added successfully."}, oMessages.ToArray())
+        Dim oActivity As DataRow = ReadData().Tables("Activity").Rows.Cast(Of DataRow).Single()
+        Assert.Equal(New Object() {"Call back", "line one" & vbLf & "line two", "a1", "bo"}, New Object() {oActivity("Subject"), oActivity("Notes"), oActivity("CompanyId"), oActivity("MemberId")})
+        Assert.Equal(New Date(2027, 5, 6), CDate(oActivity("DueDate")).Date)
+        Dim oRow As DataRow = ReadConfig(sDir).Tables("Configuration").Rows(0)
+        Assert.Equal(New Object() {"Acme", "Bob", "2027-05-06", "True"}, New Object() {oRow("LastUsedCompany"), oRow("LastUsedMember"), oRow("LastUsedDate"), oRow("AutoHide")})
+    End Sub
+
+    <Fact>
+    Public Sub Add_UnknownCompanyIsRefusedAndTheFieldsStay()
+        Dim sDir As String = NewAppDir(ConfigWith("p"))
+        Dim sConfig As String = File.ReadAllText(Path.Combine(sDir, "config.xml"))
+        Dim oMessages As List(Of String) = Nothing
+        RunMain(Sub()
+                    ClickTray(MouseButtons.Left)
+                    Dim oForm As frmMain = Global.GC.ConnectWise.FastActivities.My.MyProject.Forms.frmMain
+                    oForm.ucmbCompany.Text = "Zeta"
+                    oForm.utxtSubject.Text = "Call back"
+                    oMessages = AnswerMessageBox(DialogResult.OK)
+                    oForm.ubtnAdd.PerformClick()
+                    Assert.True(oForm.Visible)
+                    Assert.Equal("Call back", oForm.utxtSubject.Text)
+                End Sub)
+        Assert.StartsWith("The activity could not be added.", oMessages.Single())
+        Assert.Null(ReadData().Tables("Activity"))
+        Assert.Equal(sConfig, File.ReadAllText(Path.Combine(sDir, "config.xml")))
     End Sub
 
 End Class

@@ -17,4 +17,14 @@ Namespace ConnectWiseWebServices
         Inherits ApiAction
     End Class
 
+    ''' <summary>Adds one activity for a company the service holds, assigned to a member.</summary>
+    Public Class AddActivityAction
+        Inherits ApiAction
+        Public Property Subject As String
+        Public Property Notes As String
+        Public Property DueDate As Date
+        Public Property CompanyId As String
+        Public Property MemberId As String
+    End Class
+
 End Namespace
