@@ -38,6 +38,8 @@ Namespace Infragistics.Win.UltraWinToolbars
         Private ReadOnly oTools As New ToolsCollection
         Private ReadOnly oToolbars As New ToolbarsCollection
         Private ReadOnly oEventManager As New EventManager
+        ' Set while the menus show the tools' state, which is no use of them.
+        Private bShowing As Boolean
 
         Public Event ToolClick(ByVal sender As Object, ByVal e As ToolClickEventArgs)
         Public Event ToolValueChanged(ByVal sender As Object, ByVal e As ToolEventArgs)
@@ -78,6 +80,86 @@ Namespace Infragistics.Win.UltraWinToolbars
         End Sub
 
         Public Sub EndInit() Implements ISupportInitialize.EndInit
+            ' The designer has made the tools and the dock areas by now: each toolbar becomes a
+            ' menu strip in the container's top dock area.
+            Dim oArea As UltraToolbarsDockArea = DockWithinContainer.Controls.OfType(Of UltraToolbarsDockArea)().First(Function(a) a.ToolbarsManager Is Me AndAlso a.DockedPosition = DockedPosition.Top)
+            For Each oToolbar As UltraToolbar In oToolbars
+                Dim oStrip As New MenuStrip With {.Dock = DockStyle.Top}
+                oStrip.Items.AddRange(oToolbar.NonInheritedTools.Select(Function(t) NewItem(t.Key)).ToArray())
+                oArea.Controls.Add(oStrip)
+                oArea.Height = oStrip.PreferredSize.Height
+            Next
+        End Sub
+
+        ''' <summary>Draws a tool; toolbars and menus hold copies, the manager's tool of the key holds the state.</summary>
+        Private Function NewItem(ByVal sKey As String) As ToolStripItem
+            Dim oTool As ToolBase = oTools(sKey)
+            Dim oItem As ToolStripItem
+            If TypeOf oTool Is IListTool Then
+                Dim oList As IListTool = CType(oTool, IListTool)
+                Dim cboTool As New ToolStripComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList}
+                cboTool.Items.AddRange(oList.Items)
+                AddHandler cboTool.SelectedIndexChanged, Sub()
+                                                              If bShowing Then Exit Sub
+                                                              oList.SelectedIndex = cboTool.SelectedIndex
+                                                              OnToolValueChanged(oTool)
+                                                          End Sub
+                cboTool.ToolTipText = oTool.SharedProps.Caption
+                oItem = cboTool
+            Else
+                Dim mnuTool As New ToolStripMenuItem(If(oTool.SharedProps.Caption, sKey))
+                If TypeOf oTool Is PopupMenuTool Then
+                    mnuTool.DropDownItems.AddRange(CType(oTool, PopupMenuTool).Tools.Select(Function(t) NewItem(t.Key)).ToArray())
+                    AddHandler mnuTool.DropDownOpening, Sub() ShowState(mnuTool.DropDownItems)
+                ElseIf TypeOf oTool Is PopupColorPickerTool Then
+                    ' A palette of named colours, which the style then names, and the colour dialog.
+                    For Each sColor As String In {"Black", "Gray", "Red", "Orange", "Yellow", "Green", "Blue", "Purple", "White", ""}
+                        Dim sPicked As String = sColor
+                        Dim mnuColor As New ToolStripMenuItem(If(sColor = "", "More Colors...", sColor))
+                        If sColor <> "" Then
+                            mnuColor.Image = New Bitmap(12, 12)
+                            Using gSwatch As Graphics = Graphics.FromImage(mnuColor.Image)
+                                gSwatch.Clear(Color.FromName(sColor))
+                            End Using
+                        End If
+                        AddHandler mnuColor.Click, Sub() PickColor(CType(oTool, PopupColorPickerTool), sPicked)
+                        mnuTool.DropDownItems.Add(mnuColor)
+                    Next
+                Else
+                    AddHandler mnuTool.Click, Sub()
+                                                  If TypeOf oTool Is StateButtonTool Then CType(oTool, StateButtonTool).Checked = Not CType(oTool, StateButtonTool).Checked
+                                                  OnToolClick(oTool)
+                                              End Sub
+                End If
+                oItem = mnuTool
+            End If
+            oItem.Name = sKey
+            oItem.Visible = oTool.SharedProps.Visible
+            Return oItem
+        End Function
+
+        ''' <summary>Shows the tools' state on a menu about to open.</summary>
+        Private Sub ShowState(ByVal oItems As ToolStripItemCollection)
+            bShowing = True
+            For Each oItem As ToolStripItem In oItems
+                Dim oTool As ToolBase = oTools(oItem.Name)
+                oItem.Visible = oTool.SharedProps.Visible
+                If TypeOf oTool Is StateButtonTool Then CType(oItem, ToolStripMenuItem).Checked = CType(oTool, StateButtonTool).Checked
+                If TypeOf oTool Is IListTool Then CType(oItem, ToolStripComboBox).SelectedIndex = CType(oTool, IListTool).SelectedIndex
+            Next
+            bShowing = False
+        End Sub
+
+        Private Sub PickColor(ByVal oTool As PopupColorPickerTool, ByVal sColor As String)
+            If sColor <> "" Then
+                oTool.SelectedColor = Color.FromName(sColor)
+            Else
+                Using dlgColor As New ColorDialog With {.Color = oTool.SelectedColor}
+                    If dlgColor.ShowDialog() <> DialogResult.OK Then Exit Sub
+                    oTool.SelectedColor = dlgColor.Color
+                End Using
+            End If
+            OnToolValueChanged(oTool)
         End Sub
 
         Friend Sub OnToolClick(ByVal Tool As ToolBase)
@@ -234,9 +316,16 @@ Namespace Infragistics.Win.UltraWinToolbars
         Public Property Settings As New ToolbarSettings
     End Class
 
+    ''' <summary>A tool drawn as a list to pick from.</summary>
+    Friend Interface IListTool
+        ReadOnly Property Items As String()
+        Property SelectedIndex As Integer
+    End Interface
+
     ''' <summary>A list of values to pick from; Value is the picked item's value, Text what it shows.</summary>
     Public Class ComboBoxTool
         Inherits ToolBase
+        Implements IListTool
 
         Private nSelectedIndex As Integer = -1
         Private sText As String = ""
@@ -248,7 +337,13 @@ Namespace Infragistics.Win.UltraWinToolbars
         Public Property ValueList As New ValueList(0)
         Public Property VerticalDisplayStyle As VerticalDisplayStyle
 
-        Public Property SelectedIndex As Integer
+        Friend ReadOnly Property Items As String() Implements IListTool.Items
+            Get
+                Return ValueList.ValueListItems.Select(Function(i) i.DisplayText).ToArray()
+            End Get
+        End Property
+
+        Public Property SelectedIndex As Integer Implements IListTool.SelectedIndex
             Get
                 Return nSelectedIndex
             End Get
@@ -278,6 +373,7 @@ Namespace Infragistics.Win.UltraWinToolbars
     ''' <summary>The installed font families to pick from.</summary>
     Public Class FontListTool
         Inherits ToolBase
+        Implements IListTool
 
         Private nSelectedIndex As Integer = -1
         Private sText As String = ""
@@ -288,13 +384,13 @@ Namespace Infragistics.Win.UltraWinToolbars
 
         Public Property EditAppearance As Appearance
 
-        Friend ReadOnly Property FontNames As String()
+        Friend ReadOnly Property FontNames As String() Implements IListTool.Items
             Get
                 Return FontFamily.Families.Select(Function(f) f.Name).ToArray()
             End Get
         End Property
 
-        Public Property SelectedIndex As Integer
+        Public Property SelectedIndex As Integer Implements IListTool.SelectedIndex
             Get
                 Return nSelectedIndex
             End Get
@@ -354,10 +450,22 @@ Namespace Infragistics.Win.UltraWinToolbars
         Public Property Tag As Object
     End Class
 
+    ''' <summary>Where toolbars dock: along the container's side its position names.</summary>
     Public Class UltraToolbarsDockArea
         Inherits Control
 
+        Private eDockedPosition As DockedPosition
+
         Public Property DockedPosition As DockedPosition
+            Get
+                Return eDockedPosition
+            End Get
+            Set(ByVal value As DockedPosition)
+                eDockedPosition = value
+                Me.Dock = {DockStyle.Top, DockStyle.Bottom, DockStyle.Left, DockStyle.Right}(value)
+            End Set
+        End Property
+
         Public Property ToolbarsManager As UltraToolbarsManager
     End Class
 
