@@ -254,7 +254,6 @@ Namespace AddinExpress.MSO
         ''' <summary>Creates the Office control in the host's controls and gives it this control's state.</summary>
         Friend Sub Bind(ByVal OfficeControls As Office.CommandBarControls, ByVal Before As Object)
             oOffice = OfficeControls.Add(OfficeType, Nothing, Nothing, Before, Temporary)
-            oOffice.Tag = ControlTag
             oOffice.Caption = sCaption
             oOffice.Visible = bVisible
             oOffice.BeginGroup = bBeginGroup
@@ -268,8 +267,6 @@ Namespace AddinExpress.MSO
 
     Public Class ADXCommandBarButton
         Inherits ADXCommandBarControl
-
-        Private eStyle As ADXMsoButtonStyle
 
         Public Event Click As ADXClick_EventHandler
 
@@ -286,19 +283,9 @@ Namespace AddinExpress.MSO
         Public Property FaceID As Integer
 
         Public Property Style As ADXMsoButtonStyle
-            Get
-                Return eStyle
-            End Get
-            Set(ByVal value As ADXMsoButtonStyle)
-                eStyle = value
-                If oOffice IsNot Nothing Then DirectCast(oOffice, Office.CommandBarButton).Style = CType(value, Office.MsoButtonStyle)
-            End Set
-        End Property
 
         Protected Overrides Sub OnBound()
             Dim oButton As Office.CommandBarButton = DirectCast(oOffice, Office.CommandBarButton)
-            oButton.Style = CType(eStyle, Office.MsoButtonStyle)
-            oButton.FaceId = FaceID
             AddHandler oButton.Click, Sub(Ctrl As Office.CommandBarButton, ByRef CancelDefault As Boolean) RaiseEvent Click(Me)
         End Sub
     End Class
@@ -346,8 +333,6 @@ Namespace AddinExpress.MSO
 
         Protected Overrides Sub OnBound()
             Dim oCombo As Office.CommandBarComboBox = DirectCast(oOffice, Office.CommandBarComboBox)
-            oCombo.Width = Width
-            oCombo.DropDownWidth = DropDownWidth
             oCombo.Text = sText
             For Each sItem As String In oItems.All
                 oCombo.AddItem(sItem)

@@ -145,7 +145,7 @@ Namespace Infragistics.Win.UltraWinGrid
                         oRows.Add(New UltraGridRow(Me, oView.Row, False))
                     Next
                     For Each oRow As UltraGridRow In oRows.ToArray()
-                        RaiseEvent InitializeRow(Me, New InitializeRowEventArgs(oRow, False))
+                        RaiseEvent InitializeRow(Me, New InitializeRowEventArgs(oRow))
                     Next
                 End If
                 Render()
@@ -166,7 +166,7 @@ Namespace Infragistics.Win.UltraWinGrid
 
         ''' <summary>Removes a row after BeforeRowsDeleted lets it go and, when asked, the user agrees.</summary>
         Friend Sub DeleteRow(ByVal oRow As UltraGridRow, ByVal bDisplayPrompt As Boolean)
-            Dim e As New BeforeRowsDeletedEventArgs(New UltraGridRow() {oRow}, bDisplayPrompt)
+            Dim e As New BeforeRowsDeletedEventArgs(bDisplayPrompt)
             RaiseEvent BeforeRowsDeleted(Me, e)
             If e.Cancel Then Exit Sub
             If e.DisplayPromptMsg AndAlso MessageBox.Show("You have selected 1 row for deletion." & vbCrLf & "Choose Yes to delete the row or No to exit.", "Delete Rows", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then Exit Sub
@@ -183,7 +183,7 @@ Namespace Infragistics.Win.UltraWinGrid
         ''' <summary>Called by a row when one of its cells changes; the row is initialised again.</summary>
         Friend Sub OnCellChanged(ByVal oRow As UltraGridRow)
             If Not bRendering AndAlso oRows.Contains(oRow) Then
-                RaiseEvent InitializeRow(Me, New InitializeRowEventArgs(oRow, True))
+                RaiseEvent InitializeRow(Me, New InitializeRowEventArgs(oRow))
                 RequestRender()
             End If
         End Sub
@@ -285,7 +285,7 @@ Namespace Infragistics.Win.UltraWinGrid
                 oViewRow.Tag = oRow
                 oPendingAddRow = oRow
                 oRow.SetValue(sKey, oValue)
-                RaiseEvent InitializeRow(Me, New InitializeRowEventArgs(oRow, False))
+                RaiseEvent InitializeRow(Me, New InitializeRowEventArgs(oRow))
             ElseIf oRow.IsAddRow Then
                 oRow.SetValue(sKey, oValue)
             Else
@@ -311,7 +311,7 @@ Namespace Infragistics.Win.UltraWinGrid
             oTable.Rows.Add(oRow.ListObject)
             oRow.IsAddRow = False
             oRows.Add(oRow)
-            RaiseEvent InitializeRow(Me, New InitializeRowEventArgs(oRow, False))
+            RaiseEvent InitializeRow(Me, New InitializeRowEventArgs(oRow))
             RequestRender()
         End Sub
 
@@ -330,7 +330,7 @@ Namespace Infragistics.Win.UltraWinGrid
 
         ''' <summary>The add button asks BeforeRowInsert; unless cancelled, a new row joins the table.</summary>
         Private Sub AddNew_Click(ByVal sender As Object, ByVal e As EventArgs)
-            Dim oArgs As New BeforeRowInsertEventArgs(oLayout.Bands(0))
+            Dim oArgs As New BeforeRowInsertEventArgs
             RaiseEvent BeforeRowInsert(Me, oArgs)
             If oArgs.Cancel OrElse oTable Is Nothing Then Exit Sub
             Dim oNewRow As DataRow = oTable.NewRow()
@@ -338,7 +338,7 @@ Namespace Infragistics.Win.UltraWinGrid
             Dim oRow As New UltraGridRow(Me, oNewRow, False)
             oRows.Add(oRow)
             oActiveRow = oRow
-            RaiseEvent InitializeRow(Me, New InitializeRowEventArgs(oRow, False))
+            RaiseEvent InitializeRow(Me, New InitializeRowEventArgs(oRow))
             RequestRender()
         End Sub
 
@@ -559,7 +559,7 @@ Namespace Infragistics.Win.UltraWinGrid
 
         Public Property IsAddRow As Boolean
 
-        Public ReadOnly Property ListObject As DataRow
+        Friend ReadOnly Property ListObject As DataRow
             Get
                 Return oDataRow
             End Get
@@ -685,11 +685,9 @@ Namespace Infragistics.Win.UltraWinGrid
         Inherits EventArgs
 
         Private ReadOnly oRow As UltraGridRow
-        Private ReadOnly bReInitialize As Boolean
 
-        Public Sub New(ByVal Row As UltraGridRow, ByVal ReInitialize As Boolean)
+        Public Sub New(ByVal Row As UltraGridRow)
             oRow = Row
-            bReInitialize = ReInitialize
         End Sub
 
         Public ReadOnly Property Row As UltraGridRow
@@ -697,45 +695,18 @@ Namespace Infragistics.Win.UltraWinGrid
                 Return oRow
             End Get
         End Property
-
-        Public ReadOnly Property ReInitialize As Boolean
-            Get
-                Return bReInitialize
-            End Get
-        End Property
     End Class
 
     Public Class BeforeRowInsertEventArgs
         Inherits CancelEventArgs
-
-        Private ReadOnly oBand As UltraGridBand
-
-        Public Sub New(ByVal Band As UltraGridBand)
-            oBand = Band
-        End Sub
-
-        Public ReadOnly Property Band As UltraGridBand
-            Get
-                Return oBand
-            End Get
-        End Property
     End Class
 
     Public Class BeforeRowsDeletedEventArgs
         Inherits CancelEventArgs
 
-        Private ReadOnly oRows As UltraGridRow()
-
-        Public Sub New(ByVal Rows As UltraGridRow(), ByVal DisplayPromptMsg As Boolean)
-            oRows = Rows
+        Public Sub New(ByVal DisplayPromptMsg As Boolean)
             Me.DisplayPromptMsg = DisplayPromptMsg
         End Sub
-
-        Public ReadOnly Property Rows As UltraGridRow()
-            Get
-                Return oRows
-            End Get
-        End Property
 
         Public Property DisplayPromptMsg As Boolean
     End Class

@@ -136,10 +136,10 @@ Namespace OutlookHost
         ''' <summary>A right-click updates the command bars, then shows the "Context Menu" bar.</summary>
         Private Sub Mails_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs)
             If e.Button <> MouseButtons.Right Then Exit Sub
-            ContextMenu().Show(lvwMails, e.Location)
+            ContextMenuAfterUpdate().Show(lvwMails, e.Location)
         End Sub
 
-        Friend Function ContextMenu() As ContextMenuStrip
+        Friend Function ContextMenuAfterUpdate() As ContextMenuStrip
             Explorer.CommandBars.FireUpdate()
             Dim mnuContext As New ContextMenuStrip
             AddMenuItems(mnuContext.Items, Explorer.CommandBars("Context Menu").Controls)

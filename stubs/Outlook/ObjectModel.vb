@@ -162,7 +162,6 @@ Namespace Microsoft.Office.Interop.Outlook
         Friend Property [To] As String = ""
         Friend Property Subject As String = ""
         Friend Property Session As [NameSpace]
-        Friend Property Saved As Boolean
 
         Public ReadOnly Property Attachments As Attachments
             Get
@@ -186,8 +185,8 @@ Namespace Microsoft.Office.Interop.Outlook
             Return New MailItem With {.Session = Me.Session, .To = Me.SenderEmailAddress, .Subject = "RE: " & Me.Subject, .HTMLBody = sBody}
         End Function
 
+        ''' <summary>Keeps the mail as it is; there are no drafts here to file it in.</summary>
         Public Sub Save()
-            Saved = True
         End Sub
 
         ''' <summary>Files the mail in Sent Items and writes it to the sent folder.</summary>
@@ -243,8 +242,7 @@ Namespace Microsoft.Office.Interop.Outlook
             Dim sSource As String = CStr(Source)
             If Not File.Exists(sSource) Then Throw New FileNotFoundException("Cannot find this file. Verify the path and file name are correct.", sSource)
             Dim oAttachment As New Attachment With {
-                .FileName = sSource.Substring(Math.Max(sSource.LastIndexOf("/"c), sSource.LastIndexOf("\"c)) + 1),
-                .Content = File.ReadAllBytes(sSource)}
+                .FileName = sSource.Substring(Math.Max(sSource.LastIndexOf("/"c), sSource.LastIndexOf("\"c)) + 1)}
             oItems.Add(oAttachment)
             Return oAttachment
         End Function
@@ -252,7 +250,6 @@ Namespace Microsoft.Office.Interop.Outlook
 
     Public Class Attachment
         Friend Property FileName As String
-        Friend Property Content As Byte()
     End Class
 
 End Namespace

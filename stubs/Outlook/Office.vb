@@ -20,13 +20,6 @@ Namespace Microsoft.Office.Core
         msoBarPopup = 5
     End Enum
 
-    Public Enum MsoButtonStyle
-        msoButtonAutomatic = 0
-        msoButtonIcon = 1
-        msoButtonCaption = 2
-        msoButtonIconAndCaption = 3
-    End Enum
-
     ''' <summary>The command bars of an explorer, found by name; OnUpdate fires before they are shown.</summary>
     Public Class CommandBars
         Private ReadOnly oBars As New List(Of CommandBar)
@@ -127,7 +120,6 @@ Namespace Microsoft.Office.Core
                     oControl = New CommandBarComboBox
             End Select
             oControl.Type = Type
-            oControl.Parent = Me
             Dim nBefore As Integer = If(Before Is Nothing OrElse TypeOf Before Is System.Reflection.Missing, 0, CInt(Before))
             If nBefore >= 1 AndAlso nBefore <= oControls.Count Then
                 oControls.Insert(nBefore - 1, oControl)
@@ -137,9 +129,6 @@ Namespace Microsoft.Office.Core
             Return oControl
         End Function
 
-        Friend Sub Remove(ByVal Control As CommandBarControl)
-            oControls.Remove(Control)
-        End Sub
 
         Friend ReadOnly Property All As List(Of CommandBarControl)
             Get
@@ -150,20 +139,14 @@ Namespace Microsoft.Office.Core
 
     Public Class CommandBarControl
         Public Property Caption As String = ""
-        Public Property Tag As String = ""
         Public Property TooltipText As String = ""
         Public Property Visible As Boolean = True
         Public Property Enabled As Boolean = True
         Public Property BeginGroup As Boolean
         Public Property Type As MsoControlType
-        Friend Property Parent As CommandBarControls
 
         ''' <summary>Does what a user's click on the control does.</summary>
         Public Overridable Sub Execute()
-        End Sub
-
-        Public Sub Delete()
-            Parent.Remove(Me)
         End Sub
     End Class
 
@@ -174,9 +157,6 @@ Namespace Microsoft.Office.Core
         Inherits CommandBarControl
 
         Public Event Click As _CommandBarButtonEvents_ClickEventHandler
-
-        Public Property Style As MsoButtonStyle
-        Public Property FaceId As Integer
 
         Public Overrides Sub Execute()
             If Me.Enabled Then RaiseEvent Click(Me, False)
@@ -192,8 +172,6 @@ Namespace Microsoft.Office.Core
         Public Event Change As _CommandBarComboBoxEvents_ChangeEventHandler
 
         Public Property Text As String = ""
-        Public Property Width As Integer
-        Public Property DropDownWidth As Integer
 
         Public ReadOnly Property ListCount As Integer
             Get
