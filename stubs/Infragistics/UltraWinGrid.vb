@@ -295,7 +295,12 @@ Namespace Infragistics.Win.UltraWinGrid
 
         Private Sub View_RowLeave(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
             ' After the cell being left has given its value to the row.
-            If Not bRendering AndAlso oPendingAddRow IsNot Nothing Then Me.BeginInvoke(New MethodInvoker(AddressOf CommitAddRow))
+            If Not bRendering AndAlso oPendingAddRow IsNot Nothing Then Me.BeginInvoke(New MethodInvoker(AddressOf CommitAddRowIfLeft))
+        End Sub
+
+        ''' <summary>Mono raises RowLeave for Tab within the row too: the add row joins only once another row is current.</summary>
+        Private Sub CommitAddRowIfLeft()
+            If dgvView.CurrentRow Is Nothing OrElse dgvView.CurrentRow.Tag IsNot oPendingAddRow Then CommitAddRow()
         End Sub
 
         Private Sub View_Leave(ByVal sender As Object, ByVal e As EventArgs)

@@ -167,10 +167,10 @@ Namespace OutlookHost
             ShowFolder()
         End Sub
 
-        ''' <summary>Shows the add-in's options page, its PageType, under its PageTitle.</summary>
+        ''' <summary>Shows the add-in's options page, its PageType, under its PageTitle; an add-in with no page gets Options without it.</summary>
         Friend Function OptionsPage() As Form
-            Dim oPage As Control = CType(Activator.CreateInstance(oModule.GetType().Assembly.GetType(CStr(oModule.PageType))), Control)
-            Dim frmOptions As New Form With {.Text = "Options - " & oModule.PageTitle, .ClientSize = New Size(oPage.Width + 20, oPage.Height + 50), .StartPosition = FormStartPosition.CenterParent}
+            Dim oPage As Control = If(oModule.PageType Is Nothing, New Panel, CType(Activator.CreateInstance(oModule.GetType().Assembly.GetType(CStr(oModule.PageType))), Control))
+            Dim frmOptions As New Form With {.Text = "Options" & If(oModule.PageType Is Nothing, "", " - " & oModule.PageTitle), .ClientSize = New Size(oPage.Width + 20, oPage.Height + 50), .StartPosition = FormStartPosition.CenterParent}
             oPage.Location = New Point(10, 10)
             Dim btnOk As New Button With {.Text = "OK", .DialogResult = DialogResult.OK, .Location = New Point(frmOptions.ClientSize.Width - 90, oPage.Bottom + 10)}
             frmOptions.Controls.Add(oPage)

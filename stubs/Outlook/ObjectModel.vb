@@ -202,7 +202,12 @@ Namespace Microsoft.Office.Interop.Outlook
             Next
             oText.AppendLine()
             oText.Append(Me.HTMLBody)
-            File.WriteAllText(Path.Combine(Session.SentFolder, oSent.Items.Count.ToString("000") & ".txt"), oText.ToString())
+            ' Numbered after the files already in the sent folder, so an earlier run's mails stay.
+            Dim iNumber As Integer = Directory.GetFiles(Session.SentFolder, "*.txt").Length + 1
+            While File.Exists(Path.Combine(Session.SentFolder, iNumber.ToString("000") & ".txt"))
+                iNumber += 1
+            End While
+            File.WriteAllText(Path.Combine(Session.SentFolder, iNumber.ToString("000") & ".txt"), oText.ToString())
         End Sub
     End Class
 
