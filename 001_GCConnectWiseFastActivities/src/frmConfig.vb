@@ -6,7 +6,7 @@ Public Class frmConfig
 
         Me.utxtURL.Text = dsConfig.Tables("Configuration").Rows(0)("Url")
         Me.utxtUserName.Text = dsConfig.Tables("Configuration").Rows(0)("UserName")
-        Me.utxtPassword.Text = dsConfig.Tables("Configuration").Rows(0)("Password")
+        Me.utxtPassword.Text = ConfigPassword()
         Me.utxtDatabase.Text = dsConfig.Tables("Configuration").Rows(0)("Database")
 
         Me.uGridMembers.DataSource = dsConfig.Tables("Member")
@@ -45,9 +45,14 @@ Public Class frmConfig
 
         dsConfig.Tables("Configuration").Rows(0)("Url") = Me.utxtURL.Text
         dsConfig.Tables("Configuration").Rows(0)("UserName") = Me.utxtUserName.Text
-        dsConfig.Tables("Configuration").Rows(0)("Password") = Me.utxtPassword.Text
+        dsConfig.Tables("Configuration").Rows(0)("Password") = ProtectPassword(Me.utxtPassword.Text)
         dsConfig.Tables("Configuration").Rows(0)("Database") = Me.utxtDatabase.Text
         dsConfig.WriteXml(APP_PATH & "\\config.xml")
+        ' On Error Resume Next carries on past a failed step, so Err tells whether all of them ran.
+        If Err.Number <> 0 Then
+            MessageBox.Show("The settings could not be saved." & vbCrLf & Err.Description, APP_NAME, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
+            Exit Sub
+        End If
 
         MessageBox.Show("Settings saved successfully.", APP_NAME, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information)
     End Sub

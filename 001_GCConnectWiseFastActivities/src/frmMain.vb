@@ -23,7 +23,7 @@ Public Class frmMain
             Dim oAction As New ConnectWiseWebServices.AddActivityAction
             oAction.CompanyName = dsConfig.Tables("Configuration").Rows(0).Item("Database")
             oAction.IntegrationLoginId = dsConfig.Tables("Configuration").Rows(0).Item("UserName")
-            oAction.IntegrationPassword = dsConfig.Tables("Configuration").Rows(0).Item("Password")
+            oAction.IntegrationPassword = ConfigPassword()
             oAction.Subject = Me.utxtSubject.Text
             oAction.Notes = Me.rtxtNotes.Text
             oAction.DueDate = Me.udtDueDate.Value

@@ -133,14 +133,16 @@ Module modMain
             ' one row.
             dsConfig.Tables("Company").Merge(oData.Tables("Company").DefaultView.ToTable(True, "CompanyId", "CompanyName", "Configuration_Id"))
             ' The file is written only after a merge succeeds. If anything throws earlier,
-            ' config.xml stays as it was and the error is only logged.
+            ' config.xml stays as it was and the error is logged and shown.
             dsConfig.WriteXml(APP_PATH & "\config.xml")
             frmProgress.Close()
             MessageBox.Show("Companies downloaded successfully.", APP_NAME, Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Information)
         Catch ex As Exception
+            frmProgress.Close()
             hfLogger.Log("SyncCompanies", "Error while getting companies. Error returned was " & vbCrLf & _
                                   ex.Message & vbCrLf & _
                                   ex.StackTrace, Helper.Functions._2005.Logging.Logger.DetailLevel.Minimum)
+            MessageBox.Show("The companies could not be downloaded." & vbCrLf & ex.Message, APP_NAME, Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -155,7 +157,7 @@ Module modMain
             Dim oIntegrationAction As New FindPartnerCompaniesAction
             oIntegrationAction.CompanyName = dsConfig.Tables("Configuration").Rows(0).Item("Database")    ' Login company Id
             oIntegrationAction.IntegrationLoginId = dsConfig.Tables("Configuration").Rows(0).Item("UserName") ' Login Id for security
-            oIntegrationAction.IntegrationPassword = dsConfig.Tables("Configuration").Rows(0).Item("Password") ' Login password for security
+            oIntegrationAction.IntegrationPassword = ConfigPassword() ' Login password for security
             Return oIntegrationAction
         Catch ex As Exception
             hfLogger.Log("FindPartnerCompaniesAction", "Error while getting companies. Error returned was " & vbCrLf & _
@@ -164,6 +166,23 @@ Module modMain
             Return Nothing
         End Try
 
+    End Function
+
+    ''' <summary>
+    ''' config.xml keeps the password protected for the current user, so the file holds no plain
+    ''' text. A password that an earlier version kept in plain text is read as it stands.
+    ''' </summary>
+    Public Function ConfigPassword() As String
+        Dim sPassword As String = dsConfig.Tables("Configuration").Rows(0).Item("Password").ToString
+        Try
+            Return Text.Encoding.UTF8.GetString(Security.Cryptography.ProtectedData.Unprotect(Convert.FromBase64String(sPassword), Nothing, Security.Cryptography.DataProtectionScope.CurrentUser))
+        Catch
+            Return sPassword
+        End Try
+    End Function
+
+    Public Function ProtectPassword(ByVal Password As String) As String
+        Return Convert.ToBase64String(Security.Cryptography.ProtectedData.Protect(Text.Encoding.UTF8.GetBytes(Password), Nothing, Security.Cryptography.DataProtectionScope.CurrentUser))
     End Function
 
     Public Function FindCompaniesActionText() As String

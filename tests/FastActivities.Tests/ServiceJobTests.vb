@@ -42,9 +42,15 @@ Public Class ServiceJobTests
 
     <Fact>
     Public Sub SyncCompanies_ReplacesCompaniesWithTheServicesOnesAndLogsNoPassword()
-        Dim sDir As String = NewAppDir(ConfigWith("p"))
+        Dim sDir As String = NewAppDir(ConfigWith(""))
         Dim oMessages As List(Of String) = Nothing
         RunMain(Sub()
+                    ' The password is typed in Settings, as a user sets the login.
+                    ClickMenu("Settings")
+                    Dim oForm As frmConfig = Global.GC.ConnectWise.FastActivities.My.MyProject.Forms.frmConfig
+                    oForm.utxtPassword.Text = "p"
+                    AnswerMessageBox(DialogResult.OK)
+                    oForm.ubtnSave.PerformClick()
                     oMessages = AnswerMessageBox(DialogResult.OK)
                     ClickMenu("Sync Companies")
                 End Sub)
@@ -57,10 +63,14 @@ Public Class ServiceJobTests
     End Sub
 
     <Fact>
-    Public Sub SyncCompanies_RefusedLoginLeavesConfigUnchanged()
+    Public Sub SyncCompanies_RefusedLoginLeavesConfigUnchangedAndClosesTheProgressForm()
         Dim sDir As String = NewAppDir(ConfigWith("wrong"))
         Dim sConfig As String = File.ReadAllText(Path.Combine(sDir, "config.xml"))
-        RunMain(Sub() ClickMenu("Sync Companies"))
+        RunMain(Sub()
+                    AnswerMessageBox(DialogResult.OK)
+                    ClickMenu("Sync Companies")
+                    Assert.False(Application.OpenForms.OfType(Of frmProgress)().Any())
+                End Sub)
         Assert.Equal(sConfig, File.ReadAllText(Path.Combine(sDir, "config.xml")))
         Assert.Contains("Login refused", File.ReadAllText(Path.Combine(sDir, "log.txt")))
     End Sub

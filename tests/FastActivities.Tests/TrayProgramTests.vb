@@ -71,13 +71,29 @@ Public Class TrayProgramTests
                     oForm.ubtnSave.PerformClick()
                     oForm.ubtnClose.PerformClick()
                     Assert.True(oForm.IsDisposed)
+                    ' The password comes back from its protected form when Settings opens again.
+                    ClickMenu("Settings")
+                    Assert.Equal("secret", Global.GC.ConnectWise.FastActivities.My.MyProject.Forms.frmConfig.utxtPassword.Text)
                 End Sub)
         Assert.Equal(New String() {"Settings saved successfully."}, oMessages.ToArray())
         Dim oRow As DataRow = ReadConfig(sDir).Tables("Configuration").Rows(0)
         Assert.Equal("http://localhost:2/y.asmx", oRow("Url"))
         Assert.Equal("user2", oRow("UserName"))
-        Assert.Equal("secret", oRow("Password"))
+        Assert.DoesNotContain("secret", File.ReadAllText(Path.Combine(sDir, "config.xml")))
         Assert.Equal("db2", oRow("Database"))
+    End Sub
+
+    <Fact>
+    Public Sub Settings_SaveThatCannotWriteTheFileSaysSo()
+        Dim sDir As String = NewAppDir(CONFIG_WITH_LAST_USED)
+        Dim oMessages As List(Of String) = Nothing
+        RunMain(Sub()
+                    ClickMenu("Settings")
+                    Directory.Delete(sDir, True)
+                    oMessages = AnswerMessageBox(DialogResult.OK)
+                    Global.GC.ConnectWise.FastActivities.My.MyProject.Forms.frmConfig.ubtnSave.PerformClick()
+                End Sub)
+        Assert.StartsWith("The settings could not be saved.", oMessages.Single())
     End Sub
 
     <Fact>
