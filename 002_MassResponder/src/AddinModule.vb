@@ -313,6 +313,8 @@ Public Class AddinModule
 
             ' Outlook selections are 1-based, so the loop runs from 1 to Count.
             For i = 1 To OutlookApp.ActiveExplorer.Selection.Count
+                ' Only mail items are answered; a post or other item in the selection is passed over.
+                If Not TypeOf OutlookApp.ActiveExplorer.Selection.Item(i) Is Outlook.MailItem Then Continue For
                 oMail = OutlookApp.ActiveExplorer.Selection.Item(i)
                 Dim oReply As Outlook._MailItem
                 oReply = oMail.Reply()

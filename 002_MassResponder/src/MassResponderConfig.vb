@@ -117,6 +117,8 @@ Partial Public Class MassResponderConfig
             Catch error_Renamed As System.Exception
                 hfErrorDisplay.ErrorDisplay(error_Renamed, "EvvaVio – Mass Auto Responder v2.01")
                 hfLogger.Log("ugMassResponder_ClickCellButton", "Error occured when deleting the data in backend. Error returned was " & vbNewLine & error_Renamed.Message & vbNewLine & error_Renamed.StackTrace, Helper.Functions._2005.Logging.Logger.DetailLevel.Default)
+                ' The template is still in the table, so its files and its row in the grid stay.
+                Exit Sub
             Finally
                 oDataAccessObject.ACCESSDataReaderConnectionClose(CONNCETION_STRING)
             End Try
@@ -142,8 +144,8 @@ Partial Public Class MassResponderConfig
             e.Cell.Row.Delete()
 
         End If
-        ' Runs after any cell button click, Edit or Delete, so the add-in's reply types match the
-        ' table.
+        ' Runs after any cell button click, Edit or Delete (unless the delete failed), so the
+        ' add-in's reply types match the table.
         Dim oMainOL As AddinModule = AddinExpress.MSO.ADXAddinModule.CurrentInstance
 
         oMainOL.LoadResponseTypes()

@@ -144,6 +144,9 @@ Public Class frmAdd
             Catch ex As Exception
                 Call hfErrorDisplay.ErrorDisplay(ex, DEFAULT_MAIN_TITLE)
                 Call hfLogger.Log("ubtnSave_Click", "Error occured while inserting data. Error returned was " & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, CType(12, Logger.DetailLevel))
+                ' The profile was not stored: no attachments are saved for it, and the form stays
+                ' open, as after the name check, so the user can save again or close.
+                Exit Sub
             End Try
 
             oDataAccessObject.ConnectionString = CONNCETION_STRING
@@ -303,7 +306,7 @@ Public Class frmAdd
             Dim ofrmOutlookAddin As AddinModule
             ofrmOutlookAddin = CType(AddinExpress.MSO.ADXAddinModule.CurrentInstance, AddinModule)
             ' This reloads the add-in's profiles so the saved changes take effect. It runs even
-            ' when an inner step failed, because each of those steps catches its own error.
+            ' when an attachment step failed, because each of those steps catches its own error.
             ofrmOutlookAddin.LoadResponseTypes()
         Catch ex As Exception
             Call hfErrorDisplay.ErrorDisplay(ex, DEFAULT_MAIN_TITLE)
@@ -312,7 +315,8 @@ Public Class frmAdd
             Call oDataAccessObject.ACCESSDataReaderConnectionClose(CONNCETION_STRING)
         End Try
 
-        ' The form closes after every save attempt, including ones that showed an error.
+        ' The form closes after every save attempt that stored the profile row, including ones
+        ' where an attachment step showed an error.
         Me.Close()
     End Sub
 
@@ -648,7 +652,7 @@ Public Class frmAdd
 
                 ' If we matched on the pre-selected preview style,
                 ' we don't want to reset it since the user selected this item
-                If Object.ReferenceEquals(prePreviewStyle, e.Item.Tag.ToString()) Then
+                If prePreviewStyle = e.Item.Tag.ToString() Then
                     prePreviewStyle = Nothing
                 End If
 

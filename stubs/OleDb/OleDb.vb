@@ -114,6 +114,10 @@ Namespace Global.System.Data.OleDb
             Return New OleDbDataReader(ToSqlite().ExecuteReader())
         End Function
 
+        Public Function ExecuteReader(ByVal Behavior As CommandBehavior) As OleDbDataReader
+            Return New OleDbDataReader(ToSqlite().ExecuteReader(Behavior))
+        End Function
+
         Public Function ExecuteNonQuery() As Integer
             Return ToSqlite().ExecuteNonQuery()
         End Function

@@ -27,19 +27,38 @@ Public Class DataAccessTests
     End Sub
 
     <Fact>
-    Public Sub Parameters_StayQueuedAfterAFailedRun()
+    Public Sub FailedStatements_RaiseTheirErrorAndLeaveNoParameterQueued()
         Dim sDir As String = NewAddinDir()
         Dim oData = NewDataAccess(sDir)
+        Assert.ThrowsAny(Of Exception)(Sub() oData.runOLEDB("DELETE FROM tblMissing"))
         oData.AddOLEDBParameter("@Name", "lost", MassResponder.DataAccess.OLEDBAccess.OLEDBDataType.OLEDBString)
-        oData.runSQLOledb("INSERT INTO tblMissing (Name) VALUES (@Name)")
-        ' The failed run left its parameter queued, so this statement gets two values for one place.
-        oData.AddOLEDBParameter("@Name", "kept", MassResponder.DataAccess.OLEDBAccess.OLEDBDataType.OLEDBString)
-        oData.runSQLOledb("INSERT INTO tblMail (Name) VALUES (@Name)")
-        Assert.Equal(0, Execute(sDir, "SELECT * FROM tblMail").Rows.Count)
-        oData.ClearParameters()
+        Assert.ThrowsAny(Of Exception)(Sub() oData.runSQLOledb("INSERT INTO tblMissing (Name) VALUES (@Name)"))
+        ' The failed run took its parameter with it, so this statement gets its own value alone.
         oData.AddOLEDBParameter("@Name", "kept", MassResponder.DataAccess.OLEDBAccess.OLEDBDataType.OLEDBString)
         oData.runSQLOledb("INSERT INTO tblMail (Name) VALUES (@Name)")
         Assert.Equal("kept", Execute(sDir, "SELECT Name FROM tblMail").Rows(0)(0))
+    End Sub
+
+    <Fact>
+    Public Sub ReaderConnection_IsClosedByACCESSDataReaderConnectionClose()
+        Dim sDir As String = NewAddinDir()
+        Execute(sDir, "INSERT INTO tblMail (Active, Name) VALUES (1, 'a'), (1, 'b')")
+        Dim oData = NewDataAccess(sDir)
+        Dim oReader = oData.runSQLACCESSDataReader("SELECT Name FROM tblMail")
+        Assert.True(oReader.Read())
+        oData.ACCESSDataReaderConnectionClose("")
+        Assert.ThrowsAny(Of Exception)(Function() oReader.Read())
+    End Sub
+
+    ''' <summary>The SQL Server methods, against a server that can't be reached from here.</summary>
+    <Fact>
+    Public Sub SqlServerMethods_ConnectWithTheLoginValuesAndReportFailures()
+        ' With no connection string, Server, Database, UserName and Password make one.
+        Dim oData As New MassResponder.DataAccess.OLEDBAccess() With {.Server = "np:dbserver", .Database = "Templates", .UserName = "u", .Password = "p"}
+        ' A failed first call returns Nothing rather than failing while it cleans up.
+        Assert.Null(oData.runSPXMLReader("GetTemplates"))
+        Assert.Equal("Server=np:dbserver;Database=Templates;User ID=u;Password=p;", oData.ConnectionString)
+        Assert.ThrowsAny(Of Exception)(Sub() oData.runSQLXML("UPDATE tblMail SET Name='x'"))
     End Sub
 
 End Class

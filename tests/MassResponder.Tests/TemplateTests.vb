@@ -180,6 +180,32 @@ Public Class TemplateTests
     End Sub
 
     <Fact>
+    Public Sub Add_ThatTheDatabaseRefusesKeepsTheFormOpenAndSavesOnTheNextTry()
+        Dim sDir As String = NewAddinDir()
+        AddTemplate(sDir, 1, "Other")
+        Dim sDatabase As String = Path.Combine(sDir, "MassResponder.mdb")
+        Dim frmOptions As Form = ShowOptions(StartHost(sDir))
+        Dim oMessages As List(Of String) = AnswerMessageBoxes(DialogResult.OK)
+        Dim bStayedOpen As Boolean
+        InForm("frmAdd", Sub() ClickAdd(frmOptions, "ugMassResponder"),
+               Sub(f)
+                   Fill(f, "Welcome", "Hello")
+                   AttachFile(f, "alpha.txt")
+                   ' The database is away (moved, or its share gone) when Save is clicked.
+                   File.Move(sDatabase, sDatabase & ".away")
+                   ClickSave(f)
+                   bStayedOpen = f.Visible
+                   File.Move(sDatabase & ".away", sDatabase)
+                   ClickSave(f)
+               End Sub)
+        Assert.True(bStayedOpen)
+        Assert.Contains("Could not find file", oMessages(0))
+        Assert.Equal("Other,Welcome", Execute(sDir, "SELECT group_concat(Name) FROM tblMail").Rows(0)(0))
+        Assert.Equal(" / ", Stored(sDir, 1))
+        Assert.Equal("alpha.txt / alpha.txt=alpha.txt", Stored(sDir, 2))
+    End Sub
+
+    <Fact>
     Public Sub Edit_UpdatesTheTemplateAndKeepsItsFilesInStep()
         Dim sDir As String = NewAddinDir()
         AddTemplate(sDir, 1, "Welcome", "alpha.txt", "beta.txt")
@@ -241,6 +267,21 @@ Public Class TemplateTests
         Assert.Equal("Keep", Execute(sDir, "SELECT group_concat(Name) FROM tblMail").Rows(0)(0))
         Assert.Equal(" / no folder", Stored(sDir, 2))
         Assert.Equal({"Keep"}, DropDown(frmHost))
+    End Sub
+
+    <Fact>
+    Public Sub Delete_ThatTheDatabaseRefusesKeepsTheFilesAndListing()
+        Dim sDir As String = NewAddinDir()
+        AddTemplate(sDir, 1, "Kept", "alpha.txt")
+        Dim frmOptions As Form = ShowOptions(StartHost(sDir))
+        Dim sDatabase As String = Path.Combine(sDir, "MassResponder.mdb")
+        File.Move(sDatabase, sDatabase & ".away")
+        Dim oMessages As List(Of String) = AnswerMessageBoxes(DialogResult.Yes)
+        ClickCell(frmOptions, "ugMassResponder", "Delete", 0)
+        File.Move(sDatabase & ".away", sDatabase)
+        Assert.Contains(oMessages, Function(m) m.StartsWith("Could not find file"))
+        Assert.Equal({"Kept"}, Shown(frmOptions, "ugMassResponder", "Name"))
+        Assert.Equal("alpha.txt / alpha.txt=stored", Stored(sDir, 1))
     End Sub
 
     <Fact>

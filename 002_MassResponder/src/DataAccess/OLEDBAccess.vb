@@ -30,12 +30,12 @@ Public NotInheritable Class OLEDBAccess
     Private privateDataSet As DataSet
     ''' <summary>
     ''' One list is shared by every stored procedure and OLE DB call on this instance. Entries stay
-    ''' until ClearParameters or a successful runSQLOledb removes them, so parameters added for one
-    ''' call are sent again with the next unless cleared.
+    ''' until ClearParameters or runSQLOledb, whether it succeeds or fails, removes them, so
+    ''' parameters added for one stored procedure call are sent again with the next unless cleared.
     ''' </summary>
     Private privateParameterList As ArrayList = New ArrayList()
     Private privateConnectionString As String
-    'These Paramters used for connectionstring if not specified
+    'These Paramters used for connectionstring if not specified (see SQLConnectionString)
     Private privateServer As String
     Private privateDatabase As String
     Private privateUserName As String
@@ -243,6 +243,17 @@ Public NotInheritable Class OLEDBAccess
         End Set
     End Property
 
+    ''' <summary>
+    ''' The string the SQL Server methods connect with: the one given, or else one built from
+    ''' Server, Database, UserName and Password as the four-value constructor builds it.
+    ''' </summary>
+    Private ReadOnly Property SQLConnectionString() As String
+        Get
+            If privateConnectionString <> "" Then Return privateConnectionString
+            Return "Server=" & privateServer & ";Database=" & privateDatabase & ";User ID=" & privateUserName & ";Password=" & privatePassword & ";"
+        End Get
+    End Property
+
 #End Region
 
 #End Region
@@ -272,7 +283,7 @@ Public NotInheritable Class OLEDBAccess
         ValidateSQLStatement(SQL)
         Try
             If privateDisposedBoolean Then Throw New ObjectDisposedException(privateModuleName, "This object has already been disposed. You cannot reuse it.")
-            privateConnection = New SqlConnection(privateConnectionString)
+            privateConnection = New SqlConnection(SQLConnectionString)
             privateCommand = New SqlCommand(SQL, privateConnection)
             privateDataSet = New DataSet
             privateSQLDataAdapter = New SqlDataAdapter(privateCommand)
@@ -313,13 +324,13 @@ Public NotInheritable Class OLEDBAccess
 
         Try
             If privateDisposedBoolean Then Throw New ObjectDisposedException(privateModuleName, "This object has already been disposed. You cannot reuse it.")
-            privateConnection = New SqlConnection(privateConnectionString)
+            privateConnection = New SqlConnection(SQLConnectionString)
             privateCommand = New SqlCommand(SQL, privateConnection)
             ' ExecuteReader needs an open connection. On success the connection is left open
-            ' because the reader streams rows through it, and only the failure path closes it
-            ' here.
+            ' because the reader streams rows through it, and closing the reader closes it; only
+            ' the failure path closes it here.
             privateConnection.Open()
-            privateDataReader = privateCommand.ExecuteReader
+            privateDataReader = privateCommand.ExecuteReader(CommandBehavior.CloseConnection)
             runSQLDataReader = privateDataReader
         Catch ex As Exception
             privateConnection.Close()
@@ -338,13 +349,14 @@ Public NotInheritable Class OLEDBAccess
 
         Try
             If privateDisposedBoolean Then Throw New ObjectDisposedException(privateModuleName, "This object has already been disposed. You cannot reuse it.")
-            privateConnection = New SqlConnection(privateConnectionString)
+            privateConnection = New SqlConnection(SQLConnectionString)
             privateCommand = New SqlCommand(SQL, privateConnection)
             privateConnection.Open()
             ' Runs the statement only for its side effects; no result is returned to the caller,
-            ' and any error is swallowed.
+            ' and an error reaches the caller.
             privateCommand.ExecuteNonQuery()
         Catch ex As Exception
+            Throw
         Finally
             If privateXMLReader IsNot Nothing Then privateXMLReader.Close()
             privateConnection.Close()
@@ -374,7 +386,7 @@ Public NotInheritable Class OLEDBAccess
 
         Try
             If privateDisposedBoolean Then Throw New ObjectDisposedException(privateModuleName, "This object has already been disposed. You cannot reuse it")
-            privateConnection = New SqlConnection(privateConnectionString)
+            privateConnection = New SqlConnection(SQLConnectionString)
             Dim DS As DataSet = New DataSet
             privateCommand = New SqlCommand(SPName, privateConnection)
             ' SPName must be the procedure name alone. Queued names must match the procedure's own
@@ -425,7 +437,7 @@ Public NotInheritable Class OLEDBAccess
 
         Try
             If privateDisposedBoolean Then Throw New ObjectDisposedException(privateModuleName, "This object has already been disposed. You cannot reuse it")
-            privateConnection = New SqlConnection(privateConnectionString)
+            privateConnection = New SqlConnection(SQLConnectionString)
             privateCommand = New SqlCommand(SPName, privateConnection)
             privateCommand.CommandType = CommandType.StoredProcedure
 
@@ -437,7 +449,8 @@ Public NotInheritable Class OLEDBAccess
             End While
 
             privateConnection.Open()
-            privateDataReader = privateCommand.ExecuteReader
+            ' Closing the reader closes the connection too.
+            privateDataReader = privateCommand.ExecuteReader(CommandBehavior.CloseConnection)
             runSPDataReader = privateDataReader
 
         Catch ex As Exception
@@ -466,7 +479,7 @@ Public NotInheritable Class OLEDBAccess
 
         Try
             If privateDisposedBoolean Then Throw New ObjectDisposedException(privateModuleName, "This object has already been disposed. You cannot reuse it")
-            privateConnection = New SqlConnection(privateConnectionString)
+            privateConnection = New SqlConnection(SQLConnectionString)
             privateCommand = New SqlCommand(SPName, privateConnection)
             privateCommand.CommandType = CommandType.StoredProcedure
 
@@ -480,7 +493,9 @@ Public NotInheritable Class OLEDBAccess
             privateConnection.Open()
             ' ExecuteXmlReader expects the procedure to return XML, for example through FOR XML.
             privateXMLReader = privateCommand.ExecuteXmlReader
-            While (privateXMLReader.Read())
+            ' ReadOuterXml moves on to the next fragment itself, so Read runs only once first.
+            privateXMLReader.Read()
+            While Not privateXMLReader.EOF
                 ' Each fragment is followed by "<BR>", which lets the result be shown as HTML
                 ' lines.
                 strxmlout = strxmlout + privateXMLReader.ReadOuterXml() + "<BR>"
@@ -489,7 +504,7 @@ Public NotInheritable Class OLEDBAccess
 
         Catch ex As Exception
         Finally
-            privateXMLReader.Close()
+            If privateXMLReader IsNot Nothing Then privateXMLReader.Close()
             privateConnection.Close()
         End Try
 
@@ -513,9 +528,10 @@ Public NotInheritable Class OLEDBAccess
 
         runSPOutput = New ArrayList
 
-        ' This method has no Try, so the disposed check and any database error reach the caller.
+        ' This method catches nothing, so the disposed check and any database error reach the
+        ' caller; the connection is closed either way.
         If privateDisposedBoolean Then Throw New ObjectDisposedException(privateModuleName, "This object has already been disposed. You cannot reuse it")
-        privateConnection = New SqlConnection(privateConnectionString)
+        privateConnection = New SqlConnection(SQLConnectionString)
         privateCommand = New SqlCommand(SPName, privateConnection)
         privateCommand.CommandType = CommandType.StoredProcedure
 
@@ -526,9 +542,13 @@ Public NotInheritable Class OLEDBAccess
             privateCommand.Parameters.Add(SqlPara)
         End While
 
-        privateConnection.Open()
-        ' Output and return values are filled in only after the command has completed.
-        privateCommand.ExecuteNonQuery()
+        Try
+            privateConnection.Open()
+            ' Output and return values are filled in only after the command has completed.
+            privateCommand.ExecuteNonQuery()
+        Finally
+            privateConnection.Close()
+        End Try
 
         For Each SQLPara In privateCommand.Parameters
             If (SqlPara.Direction = ParameterDirection.Output Or SqlPara.Direction = ParameterDirection.ReturnValue) Then
@@ -589,9 +609,9 @@ Public NotInheritable Class OLEDBAccess
     Public Sub ACCESSDataReaderConnectionClose(ByVal OLEDBConnectionString As String)
         'Check if Access connection is Open,if it is open the connection will close
 
-        Dim privateAccessConnection1 As OleDbConnection = New OleDbConnection(OLEDBConnectionString)
-        If privateAccessConnection1.State = ConnectionState.Open Then
-            MsgBox("Entering  Public Sub ACCESSDataReaderConnectionClose for connection closed")
+        Dim privateAccessConnection1 As OleDbConnection = privateAccessConnection
+        If privateAccessConnection1 IsNot Nothing AndAlso privateAccessConnection1.State = ConnectionState.Open Then
+            Debug.WriteLine("Entering  Public Sub ACCESSDataReaderConnectionClose for connection closed")
             privateAccessConnection1.Close()
         End If
 
@@ -614,11 +634,13 @@ Public NotInheritable Class OLEDBAccess
         Try
             If privateDisposedBoolean Then Throw New ObjectDisposedException(privateModuleName, "This object has already been disposed. You cannot reuse it.")
             myConnection = New OleDbConnection(privateConnectionString)
+            ' Kept in the field too, so that ACCESSDataReaderConnectionClose can shut it.
+            privateAccessConnection = myConnection
             myCommand = New OleDbCommand(SQL, myConnection)
             ' On success the connection stays open for the reader, and the caller must close the
-            ' reader. Only the failure path closes the connection here.
+            ' reader, which closes the connection. Only the failure path closes it here.
             myConnection.Open()
-            privateDataReader = myCommand.ExecuteReader
+            privateDataReader = myCommand.ExecuteReader(CommandBehavior.CloseConnection)
             runSQLACCESSDataReader = privateDataReader
         Catch ex As Exception
             myConnection.Close()
@@ -636,6 +658,7 @@ Public NotInheritable Class OLEDBAccess
             myConnection.Open()
             myCommand.ExecuteNonQuery()
         Catch ex As Exception
+            Throw
         Finally
             myConnection.Close()
         End Try
@@ -687,11 +710,11 @@ Public NotInheritable Class OLEDBAccess
             End While
 
             myCommand.ExecuteNonQuery()
-            ' Runs only after a successful execute. After a failure, the queued parameters remain
-            ' for the next call.
-            privateParameterList.Clear()
         Catch ex As Exception
+            Throw
         Finally
+            ' Runs after a failed execute too, so no parameter is sent again with the next call.
+            privateParameterList.Clear()
             privateAccessConnection.Close()
         End Try
     End Sub
@@ -940,7 +963,7 @@ Public NotInheritable Class OLEDBAccess
 
 
             Try
-                MsgBox("Entering Public Sub Close() For Close the connection()  ")
+                Debug.WriteLine("Entering Public Sub Close() For Close the connection()  ")
                 privateAccessConnection.Close()
             Catch
                 'Do nothing
