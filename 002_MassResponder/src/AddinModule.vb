@@ -158,12 +158,12 @@ Public Class AddinModule
         If Not System.IO.Directory.Exists(sAppPath) Then System.IO.Directory.CreateDirectory(sAppPath)
         hfLogger.InitializeLog(sAppPath & "\Log.txt", modMain.LogLevel, 10000)
         If System.IO.File.Exists(sDatabasePath) Then
-            CONNCETION_STRING = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & sDatabasePath & ";user Id=admin;Password=;"
+            CONNECTION_STRING = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & sDatabasePath & ";user Id=admin;Password=;"
             InitializeComponent()
         Else
             ' An empty connection string marks a missing database. LoadResponseTypes exits on it
             ' without reading the controls, which were never created.
-            CONNCETION_STRING = ""
+            CONNECTION_STRING = ""
         End If
     End Sub
 
@@ -272,7 +272,7 @@ Public Class AddinModule
             ' Warnings are turned off before any reply is built so each item does not trigger a
             ' prompt. Finally turns them back on, including after Exit Sub or an error.
             oDisabler.DisableOOMWarnings = True
-            oDataAccessObject.ConnectionString = CONNCETION_STRING
+            oDataAccessObject.ConnectionString = CONNECTION_STRING
 
             Dim sResponseText As String = ""
             Dim sAttachments As String() = Nothing
@@ -291,7 +291,7 @@ Public Class AddinModule
 
                 Dim oConnection As System.Data.OleDb.OleDbConnection
                 oConnection = New System.Data.OleDb.OleDbConnection()
-                oConnection.ConnectionString = CONNCETION_STRING
+                oConnection.ConnectionString = CONNECTION_STRING
                 Try
                     ' DISTINCT attaches a file name once even if it is listed twice for the same
                     ' template.
@@ -307,7 +307,7 @@ Public Class AddinModule
                 ' On a missing template, the reader connection is closed here because Exit Sub
                 ' skips the reply loop.
                 MessageBox.Show("Could not find the response template. Please contact support@evvavio.example.", "EvvaVio – Mass Auto Responder v2.01", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                oDataAccessObject.ACCESSDataReaderConnectionClose(CONNCETION_STRING)
+                oDataAccessObject.ACCESSDataReaderConnectionClose(CONNECTION_STRING)
                 Exit Sub
             End If
 
@@ -342,18 +342,18 @@ Public Class AddinModule
             hfLogger.Log("SendMail", "Error while sending response. Error returned was " & Constants.vbNewLine & ex.Message & Constants.vbNewLine & ex.StackTrace, Logger.DetailLevel.Errors)
         Finally
             If Not oMail Is Nothing Then Runtime.InteropServices.Marshal.ReleaseComObject(oMail)
-            oDataAccessObject.ACCESSDataReaderConnectionClose(CONNCETION_STRING)
+            oDataAccessObject.ACCESSDataReaderConnectionClose(CONNECTION_STRING)
             oDisabler.DisableOOMWarnings = False
         End Try
     End Sub
     Public Sub LoadResponseTypes()
-        If CONNCETION_STRING = "" Then
+        If CONNECTION_STRING = "" Then
             Exit Sub
         End If
         Try
             ' The list is cleared first, so reloading never duplicates names.
             cmdddlMassResponder.Items.Clear()
-            oDataAccessObject.ConnectionString = CONNCETION_STRING
+            oDataAccessObject.ConnectionString = CONNECTION_STRING
             ' Only active templates are listed.
             Dim oReader As System.Data.OleDb.OleDbDataReader = oDataAccessObject.runSQLACCESSDataReader("SELECT Name FROM tblMail WHERE Active=True")
             Try
@@ -365,9 +365,9 @@ Public Class AddinModule
                     End While
                     oReader.Close()
                 End If
-                oDataAccessObject.ACCESSDataReaderConnectionClose(CONNCETION_STRING)
+                oDataAccessObject.ACCESSDataReaderConnectionClose(CONNECTION_STRING)
             Catch ex As Exception
-                oDataAccessObject.ACCESSDataReaderConnectionClose(CONNCETION_STRING)
+                oDataAccessObject.ACCESSDataReaderConnectionClose(CONNECTION_STRING)
                 hfErrorDisplay.ErrorDisplay(ex, "EvvaVio – Mass Auto Responder v2.01")
                 hfLogger.Log("LoadResponseTypes", "Error while reading data. Error returned was" & Constants.vbNewLine & ex.Message & Constants.vbNewLine & ex.StackTrace, Logger.DetailLevel.Errors)
             End Try
@@ -375,7 +375,7 @@ Public Class AddinModule
             hfErrorDisplay.ErrorDisplay(ex, "EvvaVio – Mass Auto Responder v2.01")
             hfLogger.Log("LoadResponseTypes", "Error while loading response types. Error returned was" & Constants.vbNewLine & ex.Message & Constants.vbNewLine & ex.StackTrace, Logger.DetailLevel.Errors)
         Finally
-            oDataAccessObject.ACCESSDataReaderConnectionClose(CONNCETION_STRING)
+            oDataAccessObject.ACCESSDataReaderConnectionClose(CONNECTION_STRING)
         End Try
     End Sub
 
@@ -424,7 +424,7 @@ Public Class AddinModule
                                         ' is tied to a row index, so re-adding reuses the same
                                         ' button.
                                         oCmdBarControl = AddControl(cmdCommandBar, typeCmdBarPopup, "Mass Responder", "MY_UNIQUE_TAG 1", 2, True, New ADXClick_EventHandler(AddressOf SendAllClick_Event))
-                                        oDataAccessObject.ConnectionString = CONNCETION_STRING
+                                        oDataAccessObject.ConnectionString = CONNECTION_STRING
                                         ' This uses the same Active=True filter as
                                         ' LoadResponseTypes, so the context menu and the drop-down
                                         ' list offer the same templates.
@@ -440,7 +440,7 @@ Public Class AddinModule
                             End If
                         Finally
                             If Not oCmdBarMain Is Nothing Then Runtime.InteropServices.Marshal.ReleaseComObject(oCmdBarMain)
-                            oDataAccessObject.ACCESSDataReaderConnectionClose(CONNCETION_STRING)
+                            oDataAccessObject.ACCESSDataReaderConnectionClose(CONNECTION_STRING)
                         End Try
                         ' CommandBarsObj is cleared after each use, so the next update sets it
                         ' from the current explorer again.
@@ -459,7 +459,7 @@ Public Class AddinModule
                     If Not oCurrentFolder Is Nothing Then
                         Runtime.InteropServices.Marshal.ReleaseComObject(oCurrentFolder)
                     End If
-                    oDataAccessObject.ACCESSDataReaderConnectionClose(CONNCETION_STRING)
+                    oDataAccessObject.ACCESSDataReaderConnectionClose(CONNECTION_STRING)
                 End Try
             Finally
 
@@ -470,7 +470,7 @@ Public Class AddinModule
                 If Not oExplorer Is Nothing Then
                     Runtime.InteropServices.Marshal.ReleaseComObject(oExplorer)
                 End If
-                oDataAccessObject.ACCESSDataReaderConnectionClose(CONNCETION_STRING)
+                oDataAccessObject.ACCESSDataReaderConnectionClose(CONNECTION_STRING)
             End Try
         Catch
         End Try

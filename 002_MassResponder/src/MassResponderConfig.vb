@@ -83,7 +83,7 @@ Partial Public Class MassResponderConfig
                 hfLogger.Log("ugMassResponder_ClickCellButton", "Error occured when editing the grid. Error returned was" & vbNewLine & ex.Message & vbNewLine & ex.StackTrace, Helper.Functions._2005.Logging.Logger.DetailLevel.Default)
             Finally
                 ' Closes the connection even if the form or the rebind throws.
-                oDataAccessObject.ACCESSDataReaderConnectionClose(CONNCETION_STRING)
+                oDataAccessObject.ACCESSDataReaderConnectionClose(CONNECTION_STRING)
             End Try
 
 
@@ -93,7 +93,7 @@ Partial Public Class MassResponderConfig
             'We will delete the attachments hard link in the DB
             Try
                 Dim sDelAttach As String = ""
-                oDataAccessObject.ConnectionString = CONNCETION_STRING
+                oDataAccessObject.ConnectionString = CONNECTION_STRING
                 ' Cells(0) is the ID column only because ID comes first in the SELECT in BindGrid.
                 ' Attachment rows are removed before the tblMail row they refer to.
                 sDelAttach = "DELETE FROM tblAttachments WHERE MailId=" & CInt(ugMassResponder.ActiveRow.Cells(0).Value)
@@ -103,13 +103,13 @@ Partial Public Class MassResponderConfig
                 hfErrorDisplay.ErrorDisplay(error_Renamed, "EvvaVio – Mass Auto Responder v2.01")
                 hfLogger.Log("ugMassResponder_ClickCellButton", "Error occured when deleting the data in backend. Error returned was " & vbNewLine & error_Renamed.Message & vbNewLine & error_Renamed.StackTrace, Helper.Functions._2005.Logging.Logger.DetailLevel.Default)
             Finally
-                oDataAccessObject.ACCESSDataReaderConnectionClose(CONNCETION_STRING)
+                oDataAccessObject.ACCESSDataReaderConnectionClose(CONNECTION_STRING)
             End Try
 
 
             Try
                 'Delete from database
-                oDataAccessObject.ConnectionString = CONNCETION_STRING
+                oDataAccessObject.ConnectionString = CONNECTION_STRING
                 Dim sSQL As String = ""
                 sSQL = "DELETE FROM tblMail WHERE ID=" & CInt(ugMassResponder.ActiveRow.Cells(0).Value)
                 oDataAccessObject.runOLEDB(sSQL)
@@ -120,7 +120,7 @@ Partial Public Class MassResponderConfig
                 ' The template is still in the table, so its files and its row in the grid stay.
                 Exit Sub
             Finally
-                oDataAccessObject.ACCESSDataReaderConnectionClose(CONNCETION_STRING)
+                oDataAccessObject.ACCESSDataReaderConnectionClose(CONNECTION_STRING)
             End Try
 
             'Delete from attachments folder
@@ -135,7 +135,7 @@ Partial Public Class MassResponderConfig
                 hfErrorDisplay.ErrorDisplay(error_Renamed, "EvvaVio – Mass Auto Responder v2.01")
                 hfLogger.Log("ugMassResponder_ClickCellButton", "Error occured when deleting  the grid data. Error returned was" & vbNewLine & error_Renamed.Message & vbNewLine & error_Renamed.StackTrace, Helper.Functions._2005.Logging.Logger.DetailLevel.Default)
             Finally
-                oDataAccessObject.ACCESSDataReaderConnectionClose(CONNCETION_STRING)
+                oDataAccessObject.ACCESSDataReaderConnectionClose(CONNECTION_STRING)
             End Try
 
 
@@ -169,7 +169,7 @@ Partial Public Class MassResponderConfig
     Sub BindGrid()
         Try
             Dim oDataSet As DataSet = New DataSet()
-            oDataAccessObject.ConnectionString = CONNCETION_STRING
+            oDataAccessObject.ConnectionString = CONNECTION_STRING
             ' The aliases must match the column keys used in InitializeLayout and ClickCellButton.
             ' Edit and Delete are empty columns that only hold the image buttons.
             Dim sSQL As String = "" & "SELECT ID,Active,Name,MailText AS ResponseText,'' AS Edit,'' AS [Delete] " & "FROM tblMail"
@@ -180,7 +180,7 @@ Partial Public Class MassResponderConfig
             hfErrorDisplay.ErrorDisplay(error_Renamed, "EvvaVio – Mass Auto Responder v2.01")
             hfLogger.Log("BindGrid", "Error occured while bind grid. Error returned was" & vbNewLine & error_Renamed.Message & vbNewLine & error_Renamed.StackTrace, Helper.Functions._2005.Logging.Logger.DetailLevel.Default)
         Finally
-            oDataAccessObject.ACCESSDataReaderConnectionClose(CONNCETION_STRING)
+            oDataAccessObject.ACCESSDataReaderConnectionClose(CONNECTION_STRING)
         End Try
 
 

@@ -55,7 +55,7 @@ Public Class frmAdd
 
         Try
             ds = New DataSet
-            oDataAccessObject.ConnectionString = CONNCETION_STRING
+            oDataAccessObject.ConnectionString = CONNECTION_STRING
             ds = oDataAccessObject.runSQLACCESSDataSet("SELECT DISTINCT(Attachments) FROM tblAttachments WHERE MailId=" & iID, Nothing)
 
             If iID <> 0 And ds.Tables(0).Rows.Count <> 0 Then
@@ -82,7 +82,7 @@ Public Class frmAdd
             Call hfLogger.Log("frmAdd_Load", "Error occured when Loading the page. Error returned was" & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, CType(12, Logger.DetailLevel))
         Finally
             ' Finally closes the connection whether or not the load failed.
-            Call oDataAccessObject.ACCESSDataReaderConnectionClose(CONNCETION_STRING)
+            Call oDataAccessObject.ACCESSDataReaderConnectionClose(CONNECTION_STRING)
         End Try
 
         ' Runs after the attachment load even if it failed, so the toolbar always starts in its
@@ -108,7 +108,7 @@ Public Class frmAdd
                 Exit Sub
             End If
 
-            oDataAccessObject.ConnectionString = CONNCETION_STRING
+            oDataAccessObject.ConnectionString = CONNECTION_STRING
 
             For intCount = 0 To dtFileName.Rows.Count - 1
                 If strFileNameSaved = "" Then
@@ -149,11 +149,11 @@ Public Class frmAdd
                 Exit Sub
             End Try
 
-            oDataAccessObject.ConnectionString = CONNCETION_STRING
+            oDataAccessObject.ConnectionString = CONNECTION_STRING
             Try
                 strSQL = ""
                 If iID = 0 Then
-                    oDataAccessObject.ConnectionString = CONNCETION_STRING
+                    oDataAccessObject.ConnectionString = CONNECTION_STRING
                     dsMaxID = New DataSet
 
                     Try
@@ -174,7 +174,7 @@ Public Class frmAdd
                         IO.Directory.CreateDirectory(sAppPath & "\Attachments\" & iMaxId & "")
                     End If
 
-                    oDataAccessObject.ConnectionString = CONNCETION_STRING
+                    oDataAccessObject.ConnectionString = CONNECTION_STRING
 
                     For intCount = 0 To dtFileName.Rows.Count - 1
                         Try
@@ -197,7 +197,7 @@ Public Class frmAdd
                     Next
                 Else
                     If iID <> 0 Then
-                        oDataAccessObject.ConnectionString = CONNCETION_STRING
+                        oDataAccessObject.ConnectionString = CONNECTION_STRING
                         Try
                             ' On edit, the attachment rows are replaced rather than compared:
                             ' every row for this profile is deleted and the current list is
@@ -209,7 +209,7 @@ Public Class frmAdd
                             Call hfLogger.Log("ubtnSave_Click", "Error occured while deleting the data to backend. Error return was " & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, CType(12, Logger.DetailLevel))
                         End Try
 
-                        oDataAccessObject.ConnectionString = CONNCETION_STRING
+                        oDataAccessObject.ConnectionString = CONNECTION_STRING
 
                         If dtFileName.Rows.Count <> 0 Then
                             For intCount = 0 To dtFileName.Rows.Count - 1
@@ -312,7 +312,7 @@ Public Class frmAdd
             Call hfErrorDisplay.ErrorDisplay(ex, DEFAULT_MAIN_TITLE)
             Call hfLogger.Log("ubtnSave_Click", "Error occured when saving the entry. Error returned was" & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, CType(12, Logger.DetailLevel))
         Finally
-            Call oDataAccessObject.ACCESSDataReaderConnectionClose(CONNCETION_STRING)
+            Call oDataAccessObject.ACCESSDataReaderConnectionClose(CONNECTION_STRING)
         End Try
 
         ' The form closes after every save attempt that stored the profile row, including ones

@@ -13,7 +13,7 @@ Module modMain
     Public sDatabasePath As String = sAppPath & "\MassResponder.mdb"
 
     ''' <summary>Set by AddinModule when the database is present; empty otherwise.</summary>
-    Public CONNCETION_STRING As String = ""
+    Public CONNECTION_STRING As String = ""
 
     Public oDataAccessObject As New DataAccess.OLEDBAccess
     Public hfLogger As New Helper.Functions._2005.Logging.Logger

@@ -27,7 +27,7 @@ Public Class AddinLoadTests
         Dim sDir As String = NewAddinDir(WithDatabase:=False)
         Dim frmHost = StartHost(sDir)
         Assert.Null(Bar(frmHost, "GC Mass Responder"))
-        Assert.Equal("", MassResponder.modMain.CONNCETION_STRING)
+        Assert.Equal("", MassResponder.modMain.CONNECTION_STRING)
     End Sub
 
     <Fact>

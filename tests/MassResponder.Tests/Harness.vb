@@ -18,7 +18,7 @@ Friend Module Harness
         MassResponder.modMain.sAppPath = sDir
         MassResponder.modMain.sAppPathImage = sDir & "\Images"
         MassResponder.modMain.sDatabasePath = sDir & "\MassResponder.mdb"
-        MassResponder.modMain.CONNCETION_STRING = ""
+        MassResponder.modMain.CONNECTION_STRING = ""
         If WithDatabase Then Execute(sDir, File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "MassResponder.sql")))
         Return sDir
     End Function
