@@ -99,9 +99,9 @@ Partial Public Class MassResponderConfig
                 sDelAttach = "DELETE FROM tblAttachments WHERE MailId=" & CInt(ugMassResponder.ActiveRow.Cells(0).Value)
                 oDataAccessObject.runOLEDB(sDelAttach)
 
-            Catch error_Renamed As System.Exception
-                hfErrorDisplay.ErrorDisplay(error_Renamed, "EvvaVio – Mass Auto Responder v2.01")
-                hfLogger.Log("ugMassResponder_ClickCellButton", "Error occured when deleting the data in backend. Error returned was " & vbNewLine & error_Renamed.Message & vbNewLine & error_Renamed.StackTrace, Helper.Functions._2005.Logging.Logger.DetailLevel.Default)
+            Catch ex As System.Exception
+                hfErrorDisplay.ErrorDisplay(ex, "EvvaVio – Mass Auto Responder v2.01")
+                hfLogger.Log("ugMassResponder_ClickCellButton", "Error occured when deleting the data in backend. Error returned was " & vbNewLine & ex.Message & vbNewLine & ex.StackTrace, Helper.Functions._2005.Logging.Logger.DetailLevel.Default)
             Finally
                 oDataAccessObject.ACCESSDataReaderConnectionClose(CONNECTION_STRING)
             End Try
@@ -114,9 +114,9 @@ Partial Public Class MassResponderConfig
                 sSQL = "DELETE FROM tblMail WHERE ID=" & CInt(ugMassResponder.ActiveRow.Cells(0).Value)
                 oDataAccessObject.runOLEDB(sSQL)
 
-            Catch error_Renamed As System.Exception
-                hfErrorDisplay.ErrorDisplay(error_Renamed, "EvvaVio – Mass Auto Responder v2.01")
-                hfLogger.Log("ugMassResponder_ClickCellButton", "Error occured when deleting the data in backend. Error returned was " & vbNewLine & error_Renamed.Message & vbNewLine & error_Renamed.StackTrace, Helper.Functions._2005.Logging.Logger.DetailLevel.Default)
+            Catch ex As System.Exception
+                hfErrorDisplay.ErrorDisplay(ex, "EvvaVio – Mass Auto Responder v2.01")
+                hfLogger.Log("ugMassResponder_ClickCellButton", "Error occured when deleting the data in backend. Error returned was " & vbNewLine & ex.Message & vbNewLine & ex.StackTrace, Helper.Functions._2005.Logging.Logger.DetailLevel.Default)
                 ' The template is still in the table, so its files and its row in the grid stay.
                 Exit Sub
             Finally
@@ -131,9 +131,9 @@ Partial Public Class MassResponderConfig
                 ' everything inside it.
                 Directory.Delete(sAppPath & "\Attachments\" & ugMassResponder.ActiveRow.Cells(0).Value, True)
 
-            Catch error_Renamed As System.Exception
-                hfErrorDisplay.ErrorDisplay(error_Renamed, "EvvaVio – Mass Auto Responder v2.01")
-                hfLogger.Log("ugMassResponder_ClickCellButton", "Error occured when deleting  the grid data. Error returned was" & vbNewLine & error_Renamed.Message & vbNewLine & error_Renamed.StackTrace, Helper.Functions._2005.Logging.Logger.DetailLevel.Default)
+            Catch ex As System.Exception
+                hfErrorDisplay.ErrorDisplay(ex, "EvvaVio – Mass Auto Responder v2.01")
+                hfLogger.Log("ugMassResponder_ClickCellButton", "Error occured when deleting  the grid data. Error returned was" & vbNewLine & ex.Message & vbNewLine & ex.StackTrace, Helper.Functions._2005.Logging.Logger.DetailLevel.Default)
             Finally
                 oDataAccessObject.ACCESSDataReaderConnectionClose(CONNECTION_STRING)
             End Try
@@ -176,9 +176,9 @@ Partial Public Class MassResponderConfig
             oDataSet = oDataAccessObject.runSQLACCESSDataSet(sSQL, Nothing)
             Me.ugMassResponder.DataSource = oDataSet
 
-        Catch error_Renamed As System.Exception
-            hfErrorDisplay.ErrorDisplay(error_Renamed, "EvvaVio – Mass Auto Responder v2.01")
-            hfLogger.Log("BindGrid", "Error occured while bind grid. Error returned was" & vbNewLine & error_Renamed.Message & vbNewLine & error_Renamed.StackTrace, Helper.Functions._2005.Logging.Logger.DetailLevel.Default)
+        Catch ex As System.Exception
+            hfErrorDisplay.ErrorDisplay(ex, "EvvaVio – Mass Auto Responder v2.01")
+            hfLogger.Log("BindGrid", "Error occured while bind grid. Error returned was" & vbNewLine & ex.Message & vbNewLine & ex.StackTrace, Helper.Functions._2005.Logging.Logger.DetailLevel.Default)
         Finally
             oDataAccessObject.ACCESSDataReaderConnectionClose(CONNECTION_STRING)
         End Try
