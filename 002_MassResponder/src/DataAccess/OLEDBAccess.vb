@@ -609,10 +609,9 @@ Public NotInheritable Class OLEDBAccess
     Public Sub ACCESSDataReaderConnectionClose(ByVal OLEDBConnectionString As String)
         'Check if Access connection is Open,if it is open the connection will close
 
-        Dim privateAccessConnection1 As OleDbConnection = privateAccessConnection
-        If privateAccessConnection1 IsNot Nothing AndAlso privateAccessConnection1.State = ConnectionState.Open Then
+        If privateAccessConnection IsNot Nothing AndAlso privateAccessConnection.State = ConnectionState.Open Then
             Debug.WriteLine("Entering  Public Sub ACCESSDataReaderConnectionClose for connection closed")
-            privateAccessConnection1.Close()
+            privateAccessConnection.Close()
         End If
 
     End Sub
@@ -689,7 +688,7 @@ Public NotInheritable Class OLEDBAccess
 
         ValidateSQLStatement(SQL)
         Dim myCommand As OleDbCommand
-        Dim SqlPara As OleDbParameter
+        Dim OledbPara As OleDbParameter
         Dim Para As Parameter = Nothing
 
         Try
@@ -705,8 +704,8 @@ Public NotInheritable Class OLEDBAccess
                 Para = CType(list.Current, Parameter)
                 ' The entries are expected to have been added with AddOLEDBParameter so that their
                 ' type numbers are OleDbType values.
-                SqlPara = ConvertParameterOLEDB(Para)
-                myCommand.Parameters.Add(SqlPara)
+                OledbPara = ConvertParameterOLEDB(Para)
+                myCommand.Parameters.Add(OledbPara)
             End While
 
             myCommand.ExecuteNonQuery()
@@ -849,15 +848,15 @@ Public NotInheritable Class OLEDBAccess
     End Function
 
     Public Function ConvertParameterOLEDB(ByVal passedParameter As Parameter) As OleDbParameter
-        Dim SqlPara As OleDbParameter = New OleDbParameter()
-        SqlPara.ParameterName = passedParameter.ParameterName
-        SqlPara.Value = passedParameter.ParameterValue
+        Dim OledbPara As OleDbParameter = New OleDbParameter()
+        OledbPara.ParameterName = passedParameter.ParameterName
+        OledbPara.Value = passedParameter.ParameterValue
         ' Reads the stored number as an OleDbType, so it is only correct for entries added through
         ' AddOLEDBParameter.
-        SqlPara.OleDbType = passedParameter.ParameterDataType
-        SqlPara.Size = passedParameter.ParameterSize
-        SqlPara.Direction = passedParameter.ParameterDirectionUsed
-        Return SqlPara
+        OledbPara.OleDbType = passedParameter.ParameterDataType
+        OledbPara.Size = passedParameter.ParameterSize
+        OledbPara.Direction = passedParameter.ParameterDirectionUsed
+        Return OledbPara
 
     End Function
     ''' <summary>
@@ -897,7 +896,6 @@ Public NotInheritable Class OLEDBAccess
               & vbNewLine & " Target Site: " & ExceptionObject.TargetSite.ToString
 
 
-            Dim Log As New EventLog("Application")
             EventLog.WriteEntry(privateModuleName, Query, EventLogEntryType.Error, 55)
             'can change error number, to 3-digit number
 
