@@ -38,18 +38,18 @@ Partial Class frmConfig
         Me.uGridMembers = New Infragistics.Win.UltraWinGrid.UltraGrid
         Me.ubtnDownLoadCompanies = New Infragistics.Win.Misc.UltraButton
         Me.utxtDatabase = New Infragistics.Win.UltraWinEditors.UltraTextEditor
-        Me.UltraLabel1 = New Infragistics.Win.Misc.UltraLabel
+        Me.ulblDatabase = New Infragistics.Win.Misc.UltraLabel
         Me.ubtnClose = New Infragistics.Win.Misc.UltraButton
         Me.ubtnSave = New Infragistics.Win.Misc.UltraButton
         Me.utxtPassword = New Infragistics.Win.UltraWinEditors.UltraTextEditor
         Me.utxtUserName = New Infragistics.Win.UltraWinEditors.UltraTextEditor
         Me.utxtURL = New Infragistics.Win.UltraWinEditors.UltraTextEditor
         Me.ulblPassword = New Infragistics.Win.Misc.UltraLabel
-        Me.ulbl = New Infragistics.Win.Misc.UltraLabel
+        Me.ulblUserName = New Infragistics.Win.Misc.UltraLabel
         Me.ulblUrl = New Infragistics.Win.Misc.UltraLabel
         Me.menustripSave = New System.Windows.Forms.MenuStrip
-        Me.FgfToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
-        Me.SdfaToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.SaveToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.SaveShortcutToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         CType(Me.uGbConfig, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.uGbConfig.SuspendLayout()
         CType(Me.uGridMembers, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -65,14 +65,14 @@ Partial Class frmConfig
         Me.uGbConfig.Controls.Add(Me.uGridMembers)
         Me.uGbConfig.Controls.Add(Me.ubtnDownLoadCompanies)
         Me.uGbConfig.Controls.Add(Me.utxtDatabase)
-        Me.uGbConfig.Controls.Add(Me.UltraLabel1)
+        Me.uGbConfig.Controls.Add(Me.ulblDatabase)
         Me.uGbConfig.Controls.Add(Me.ubtnClose)
         Me.uGbConfig.Controls.Add(Me.ubtnSave)
         Me.uGbConfig.Controls.Add(Me.utxtPassword)
         Me.uGbConfig.Controls.Add(Me.utxtUserName)
         Me.uGbConfig.Controls.Add(Me.utxtURL)
         Me.uGbConfig.Controls.Add(Me.ulblPassword)
-        Me.uGbConfig.Controls.Add(Me.ulbl)
+        Me.uGbConfig.Controls.Add(Me.ulblUserName)
         Me.uGbConfig.Controls.Add(Me.ulblUrl)
         Me.uGbConfig.Controls.Add(Me.menustripSave)
         Me.uGbConfig.Location = New System.Drawing.Point(9, 9)
@@ -115,19 +115,19 @@ Partial Class frmConfig
         Me.utxtDatabase.Size = New System.Drawing.Size(197, 22)
         Me.utxtDatabase.TabIndex = 3
         '
-        'UltraLabel1
+        'ulblDatabase
         '
         Appearance3.BackColor = System.Drawing.Color.Transparent
         Appearance3.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(64, Byte), Integer))
-        Me.UltraLabel1.Appearance = Appearance3
-        Me.UltraLabel1.AutoSize = True
-        Me.UltraLabel1.Font = New System.Drawing.Font("Tahoma", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.UltraLabel1.Location = New System.Drawing.Point(9, 105)
-        Me.UltraLabel1.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
-        Me.UltraLabel1.Name = "UltraLabel1"
-        Me.UltraLabel1.Size = New System.Drawing.Size(49, 15)
-        Me.UltraLabel1.TabIndex = 5
-        Me.UltraLabel1.Text = "Database"
+        Me.ulblDatabase.Appearance = Appearance3
+        Me.ulblDatabase.AutoSize = True
+        Me.ulblDatabase.Font = New System.Drawing.Font("Tahoma", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ulblDatabase.Location = New System.Drawing.Point(9, 105)
+        Me.ulblDatabase.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.ulblDatabase.Name = "ulblDatabase"
+        Me.ulblDatabase.Size = New System.Drawing.Size(49, 15)
+        Me.ulblDatabase.TabIndex = 5
+        Me.ulblDatabase.Text = "Database"
         '
         'ubtnClose
         '
@@ -206,19 +206,19 @@ Partial Class frmConfig
         Me.ulblPassword.TabIndex = 2
         Me.ulblPassword.Text = "Password"
         '
-        'ulbl
+        'ulblUserName
         '
         Appearance6.BackColor = System.Drawing.Color.Transparent
         Appearance6.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(64, Byte), Integer))
-        Me.ulbl.Appearance = Appearance6
-        Me.ulbl.AutoSize = True
-        Me.ulbl.Font = New System.Drawing.Font("Tahoma", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.ulbl.Location = New System.Drawing.Point(9, 43)
-        Me.ulbl.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
-        Me.ulbl.Name = "ulbl"
-        Me.ulbl.Size = New System.Drawing.Size(57, 15)
-        Me.ulbl.TabIndex = 1
-        Me.ulbl.Text = "User Name"
+        Me.ulblUserName.Appearance = Appearance6
+        Me.ulblUserName.AutoSize = True
+        Me.ulblUserName.Font = New System.Drawing.Font("Tahoma", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ulblUserName.Location = New System.Drawing.Point(9, 43)
+        Me.ulblUserName.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.ulblUserName.Name = "ulblUserName"
+        Me.ulblUserName.Size = New System.Drawing.Size(57, 15)
+        Me.ulblUserName.TabIndex = 1
+        Me.ulblUserName.Text = "User Name"
         '
         'ulblUrl
         '
@@ -237,26 +237,26 @@ Partial Class frmConfig
         'menustripSave
         '
         Me.menustripSave.BackColor = System.Drawing.Color.Transparent
-        Me.menustripSave.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FgfToolStripMenuItem})
+        Me.menustripSave.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SaveToolStripMenuItem})
         Me.menustripSave.Location = New System.Drawing.Point(2, 0)
         Me.menustripSave.Name = "menustripSave"
         Me.menustripSave.Size = New System.Drawing.Size(523, 24)
         Me.menustripSave.TabIndex = 8
         Me.menustripSave.Visible = False
         '
-        'FgfToolStripMenuItem
+        'SaveToolStripMenuItem
         '
-        Me.FgfToolStripMenuItem.Name = "FgfToolStripMenuItem"
-        Me.FgfToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.S), System.Windows.Forms.Keys)
-        Me.FgfToolStripMenuItem.Size = New System.Drawing.Size(34, 20)
-        Me.FgfToolStripMenuItem.Text = "fgf"
-        Me.FgfToolStripMenuItem.Visible = False
+        Me.SaveToolStripMenuItem.Name = "SaveToolStripMenuItem"
+        Me.SaveToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.S), System.Windows.Forms.Keys)
+        Me.SaveToolStripMenuItem.Size = New System.Drawing.Size(34, 20)
+        Me.SaveToolStripMenuItem.Text = "fgf"
+        Me.SaveToolStripMenuItem.Visible = False
         '
-        'SdfaToolStripMenuItem
+        'SaveShortcutToolStripMenuItem
         '
-        Me.SdfaToolStripMenuItem.Name = "SdfaToolStripMenuItem"
-        Me.SdfaToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.S), System.Windows.Forms.Keys)
-        Me.SdfaToolStripMenuItem.Size = New System.Drawing.Size(12, 20)
+        Me.SaveShortcutToolStripMenuItem.Name = "SaveShortcutToolStripMenuItem"
+        Me.SaveShortcutToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.S), System.Windows.Forms.Keys)
+        Me.SaveShortcutToolStripMenuItem.Size = New System.Drawing.Size(12, 20)
         '
         'frmConfig
         '
@@ -292,14 +292,14 @@ Partial Class frmConfig
     Friend WithEvents utxtUserName As Infragistics.Win.UltraWinEditors.UltraTextEditor
     Friend WithEvents utxtURL As Infragistics.Win.UltraWinEditors.UltraTextEditor
     Friend WithEvents ulblPassword As Infragistics.Win.Misc.UltraLabel
-    Friend WithEvents ulbl As Infragistics.Win.Misc.UltraLabel
+    Friend WithEvents ulblUserName As Infragistics.Win.Misc.UltraLabel
     Friend WithEvents utxtPassword As Infragistics.Win.UltraWinEditors.UltraTextEditor
     Friend WithEvents ubtnClose As Infragistics.Win.Misc.UltraButton
     Friend WithEvents utxtDatabase As Infragistics.Win.UltraWinEditors.UltraTextEditor
-    Friend WithEvents UltraLabel1 As Infragistics.Win.Misc.UltraLabel
+    Friend WithEvents ulblDatabase As Infragistics.Win.Misc.UltraLabel
     Friend WithEvents ubtnDownLoadCompanies As Infragistics.Win.Misc.UltraButton
     Friend WithEvents menustripSave As System.Windows.Forms.MenuStrip
-    Friend WithEvents SdfaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveShortcutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents uGridMembers As Infragistics.Win.UltraWinGrid.UltraGrid
-    Friend WithEvents FgfToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 End Class
