@@ -34,7 +34,7 @@ Partial Class frmMain
         Me.ucmbCompany = New Infragistics.Win.UltraWinEditors.UltraComboEditor
         Me.ulblAssignTo = New Infragistics.Win.Misc.UltraLabel
         Me.ucmbAssignTo = New Infragistics.Win.UltraWinEditors.UltraComboEditor
-        Me.uChkEditor = New Infragistics.Win.UltraWinEditors.UltraCheckEditor
+        Me.uChkAutoHide = New Infragistics.Win.UltraWinEditors.UltraCheckEditor
         Me.ubtnAdd = New Infragistics.Win.Misc.UltraButton
         CType(Me.uGbMain, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.uGbMain.SuspendLayout()
@@ -56,7 +56,7 @@ Partial Class frmMain
         Me.uGbMain.Controls.Add(Me.ucmbCompany)
         Me.uGbMain.Controls.Add(Me.ulblAssignTo)
         Me.uGbMain.Controls.Add(Me.ucmbAssignTo)
-        Me.uGbMain.Controls.Add(Me.uChkEditor)
+        Me.uGbMain.Controls.Add(Me.uChkAutoHide)
         Me.uGbMain.Controls.Add(Me.ubtnAdd)
         Me.uGbMain.Location = New System.Drawing.Point(9, 9)
         Me.uGbMain.Name = "uGbMain"
@@ -140,13 +140,13 @@ Partial Class frmMain
         Me.ucmbAssignTo.Size = New System.Drawing.Size(310, 22)
         Me.ucmbAssignTo.TabIndex = 4
         '
-        'uChkEditor
+        'uChkAutoHide
         '
-        Me.uChkEditor.Location = New System.Drawing.Point(80, 250)
-        Me.uChkEditor.Name = "uChkEditor"
-        Me.uChkEditor.Size = New System.Drawing.Size(120, 20)
-        Me.uChkEditor.TabIndex = 5
-        Me.uChkEditor.Text = "Auto hide"
+        Me.uChkAutoHide.Location = New System.Drawing.Point(80, 250)
+        Me.uChkAutoHide.Name = "uChkAutoHide"
+        Me.uChkAutoHide.Size = New System.Drawing.Size(120, 20)
+        Me.uChkAutoHide.TabIndex = 5
+        Me.uChkAutoHide.Text = "Auto hide"
         '
         'ubtnAdd
         '
@@ -191,6 +191,6 @@ Partial Class frmMain
     Friend WithEvents ucmbCompany As Infragistics.Win.UltraWinEditors.UltraComboEditor
     Friend WithEvents ulblAssignTo As Infragistics.Win.Misc.UltraLabel
     Friend WithEvents ucmbAssignTo As Infragistics.Win.UltraWinEditors.UltraComboEditor
-    Friend WithEvents uChkEditor As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents uChkAutoHide As Infragistics.Win.UltraWinEditors.UltraCheckEditor
     Friend WithEvents ubtnAdd As Infragistics.Win.Misc.UltraButton
 End Class

@@ -43,12 +43,12 @@ Public Class frmMain
                 .Item("LastUsedCompany") = Me.ucmbCompany.Text
                 .Item("LastUsedMember") = Me.ucmbAssignTo.Text
                 .Item("LastUsedDate") = CDate(Me.udtDueDate.Value).ToString("yyyy-MM-dd")
-                .Item("AutoHide") = Me.uChkEditor.Checked
+                .Item("AutoHide") = Me.uChkAutoHide.Checked
             End With
             dsConfig.WriteXml(APP_PATH & "\config.xml")
             MessageBox.Show("Activity added successfully.", APP_NAME, Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Information)
             ClearFields()
-            If Me.uChkEditor.Checked Then Me.Visible = False
+            If Me.uChkAutoHide.Checked Then Me.Visible = False
         Catch ex As Exception
             ' The fields keep what was typed, so the user can mend it and press Add again.
             hfLogger.Log("AddActivity", "Error while adding activity. Error returned was " & vbCrLf & _

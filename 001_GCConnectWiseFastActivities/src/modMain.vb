@@ -75,7 +75,7 @@ Module modMain
 
             ClearFields()
             If dsConfig.Tables("Configuration").Rows.Count > 0 Then
-                frmMain.uChkEditor.Checked = dsConfig.Tables("Configuration").Rows(0).Item("AutoHide").ToString
+                frmMain.uChkAutoHide.Checked = dsConfig.Tables("Configuration").Rows(0).Item("AutoHide").ToString
                 frmMain.ucmbCompany.Text = dsConfig.Tables("Configuration").Rows(0).Item("LastUsedCompany")
                 frmMain.ucmbAssignTo.Text = dsConfig.Tables("Configuration").Rows(0).Item("LastUsedMember")
                 frmMain.udtDueDate.Value = dsConfig.Tables("Configuration").Rows(0).Item("LastUsedDate")

@@ -87,7 +87,7 @@ Public Class ServiceJobTests
                     oForm.utxtSubject.Text = "Call back"
                     oForm.rtxtNotes.Text = "line one" & vbLf & "line two"
                     oForm.udtDueDate.Value = New Date(2027, 5, 6)
-                    oForm.uChkEditor.Checked = True
+                    oForm.uChkAutoHide.Checked = True
                     oMessages = AnswerMessageBox(DialogResult.OK)
                     oForm.ubtnAdd.PerformClick()
                     Assert.False(oForm.Visible)

@@ -46,7 +46,7 @@ Public Class TrayProgramTests
                     Assert.Equal("Bob", oForm.ucmbAssignTo.Text)
                     Assert.Equal("bo", oForm.ucmbAssignTo.SelectedValue)
                     Assert.Equal(New Date(2027, 3, 4), CDate(oForm.udtDueDate.Value).Date)
-                    Assert.True(oForm.uChkEditor.Checked)
+                    Assert.True(oForm.uChkAutoHide.Checked)
                 End Sub)
     End Sub
 
