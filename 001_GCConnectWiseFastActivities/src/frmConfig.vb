@@ -47,7 +47,7 @@ Public Class frmConfig
         dsConfig.Tables("Configuration").Rows(0)("UserName") = Me.utxtUserName.Text
         dsConfig.Tables("Configuration").Rows(0)("Password") = ProtectPassword(Me.utxtPassword.Text)
         dsConfig.Tables("Configuration").Rows(0)("Database") = Me.utxtDatabase.Text
-        dsConfig.WriteXml(APP_PATH & "\\config.xml")
+        dsConfig.WriteXml(APP_PATH & "\config.xml")
         ' On Error Resume Next carries on past a failed step, so Err tells whether all of them ran.
         If Err.Number <> 0 Then
             MessageBox.Show("The settings could not be saved." & vbCrLf & Err.Description, APP_NAME, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)

@@ -29,7 +29,7 @@ Module modMain
         ' Change ID back to Zero (didn't want to release an update and risk losing the config)
         dsConfig.Tables("Member").Columns.Item("Configuration_Id").DefaultValue = 0
         ' initialize log
-        hfLogger.InitializeLog(APP_PATH & "\\log.txt", CInt(dsConfig.Tables("Configuration").Rows(0).Item("LogLevel")), 10000)
+        hfLogger.InitializeLog(APP_PATH & "\log.txt", CInt(dsConfig.Tables("Configuration").Rows(0).Item("LogLevel")), 10000)
 
         ' add the menu to the menu property
         hfLogger.Log("Main", "Create new context menu", Helper.Functions._2005.Logging.Logger.DetailLevel.Debug)
@@ -49,7 +49,7 @@ Module modMain
             .ContextMenu = mnuPopUp
             .Text = "Add activity to ConnectWise"
             .Visible = True
-            .Icon = New Icon(APP_PATH & "\\Images\favicon.ico")
+            .Icon = New Icon(APP_PATH & "\Images\favicon.ico")
         End With
         frmMain.Show()
         frmMain.Visible = False
