@@ -71,7 +71,7 @@ Partial Public Class MassResponderConfig
             Try
                 ' CInt fails on an empty ID. That case is reported by the Catch below.
                 oAddFrm = New frmAdd(CInt(e.Cell.Row.Cells("ID").Value))
-                oAddFrm.uceView.Checked = CBool(e.Cell.Row.Cells("Active").Value)
+                oAddFrm.uceActive.Checked = CBool(e.Cell.Row.Cells("Active").Value)
                 oAddFrm.utxtName.Text = CStr(e.Cell.Row.Cells("Name").Value)
                 oAddFrm.urtbMailText.Value = e.Cell.Row.Cells("ResponseText").Value
 

@@ -13,7 +13,7 @@ Partial Class frmAdd
     End Sub
     Friend WithEvents UltraGroupBox1 As Infragistics.Win.Misc.UltraGroupBox
     Friend WithEvents ubtnSave As Infragistics.Win.Misc.UltraButton
-    Friend WithEvents uceView As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents uceActive As Infragistics.Win.UltraWinEditors.UltraCheckEditor
     Friend WithEvents utxtName As Infragistics.Win.UltraWinEditors.UltraTextEditor
     Friend WithEvents ulblName As Infragistics.Win.Misc.UltraLabel
     Friend WithEvents ulblMailText As Infragistics.Win.Misc.UltraLabel
@@ -190,12 +190,12 @@ Partial Class frmAdd
         Me.PictureBox2 = New System.Windows.Forms.PictureBox
         Me.ubtnClose = New Infragistics.Win.Misc.UltraButton
         Me.utxtName = New Infragistics.Win.UltraWinEditors.UltraTextEditor
-        Me.uceView = New Infragistics.Win.UltraWinEditors.UltraCheckEditor
+        Me.uceActive = New Infragistics.Win.UltraWinEditors.UltraCheckEditor
         Me.ulblMailText = New Infragistics.Win.Misc.UltraLabel
         Me.ulblName = New Infragistics.Win.Misc.UltraLabel
         Me.ubtnSave = New Infragistics.Win.Misc.UltraButton
         Me.dlgFileAttachments = New System.Windows.Forms.OpenFileDialog
-        Me.uscFont = New Infragistics.Win.UltraWinSpellChecker.UltraSpellChecker(Me.components)
+        Me.uscSpellCheck = New Infragistics.Win.UltraWinSpellChecker.UltraSpellChecker(Me.components)
         CType(Me.UltraGroupBox1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.UltraGroupBox1.SuspendLayout()
         Me.Panel1.SuspendLayout()
@@ -204,7 +204,7 @@ Partial Class frmAdd
         CType(Me.ugFileAttach, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.PictureBox2, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.utxtName, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.uscFont, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.uscSpellCheck, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
         'UltraGroupBox1
@@ -215,7 +215,7 @@ Partial Class frmAdd
         Me.UltraGroupBox1.Controls.Add(Me.PictureBox2)
         Me.UltraGroupBox1.Controls.Add(Me.ubtnClose)
         Me.UltraGroupBox1.Controls.Add(Me.utxtName)
-        Me.UltraGroupBox1.Controls.Add(Me.uceView)
+        Me.UltraGroupBox1.Controls.Add(Me.uceActive)
         Me.UltraGroupBox1.Controls.Add(Me.ulblMailText)
         Me.UltraGroupBox1.Controls.Add(Me.ulblName)
         Me.UltraGroupBox1.Controls.Add(Me.ubtnSave)
@@ -739,20 +739,20 @@ Partial Class frmAdd
         Me.utxtName.Size = New System.Drawing.Size(503, 22)
         Me.utxtName.TabIndex = 0
         '
-        'uceView
+        'uceActive
         '
         Appearance36.FontData.Name = "Tahoma"
         Appearance36.FontData.SizeInPoints = 8.0!
-        Me.uceView.Appearance = Appearance36
-        Me.uceView.BackColor = System.Drawing.Color.Transparent
-        Me.uceView.BackColorInternal = System.Drawing.Color.Transparent
-        Me.uceView.Checked = True
-        Me.uceView.CheckState = System.Windows.Forms.CheckState.Checked
-        Me.uceView.Location = New System.Drawing.Point(522, 35)
-        Me.uceView.Name = "uceView"
-        Me.uceView.Size = New System.Drawing.Size(77, 20)
-        Me.uceView.TabIndex = 1
-        Me.uceView.Text = "Active"
+        Me.uceActive.Appearance = Appearance36
+        Me.uceActive.BackColor = System.Drawing.Color.Transparent
+        Me.uceActive.BackColorInternal = System.Drawing.Color.Transparent
+        Me.uceActive.Checked = True
+        Me.uceActive.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.uceActive.Location = New System.Drawing.Point(522, 35)
+        Me.uceActive.Name = "uceActive"
+        Me.uceActive.Size = New System.Drawing.Size(77, 20)
+        Me.uceActive.TabIndex = 1
+        Me.uceActive.Text = "Active"
         '
         'ulblMailText
         '
@@ -793,9 +793,9 @@ Partial Class frmAdd
         Me.ubtnSave.TabIndex = 4
         Me.ubtnSave.Text = "Save"
         '
-        'uscFont
+        'uscSpellCheck
         '
-        Me.uscFont.ContainingControl = Me
+        Me.uscSpellCheck.ContainingControl = Me
         '
         'frmAdd
         '
@@ -819,7 +819,7 @@ Partial Class frmAdd
         CType(Me.ugFileAttach, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.PictureBox2, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.utxtName, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.uscFont, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.uscSpellCheck, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
 
     End Sub
@@ -833,6 +833,6 @@ Partial Class frmAdd
     Friend WithEvents _Panel1_Toolbars_Dock_Area_Bottom As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
     Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
     Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
-    Friend WithEvents uscFont As Infragistics.Win.UltraWinSpellChecker.UltraSpellChecker
+    Friend WithEvents uscSpellCheck As Infragistics.Win.UltraWinSpellChecker.UltraSpellChecker
 
 End Class

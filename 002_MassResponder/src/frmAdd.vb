@@ -127,14 +127,14 @@ Public Class frmAdd
                                         "(@Active,@Name,@MailText)"
                     ' OLE DB matches parameters by position, not by name, so they must be added in
                     ' the same order as the placeholders in the SQL text.
-                    oDataAccessObject.AddOLEDBParameter("@Active", uceView.Checked, DataAccess.OLEDBAccess.OLEDBDataType.OLEDBBoolean, 0, ParameterDirection.Input)
+                    oDataAccessObject.AddOLEDBParameter("@Active", uceActive.Checked, DataAccess.OLEDBAccess.OLEDBDataType.OLEDBBoolean, 0, ParameterDirection.Input)
                     oDataAccessObject.AddOLEDBParameter("@Name", utxtName.Text, DataAccess.OLEDBAccess.OLEDBDataType.OLEDBString, 0, ParameterDirection.Input)
                     oDataAccessObject.AddOLEDBParameter("@MailText", urtbMailText.Value, DataAccess.OLEDBAccess.OLEDBDataType.OLEDBString, 0, ParameterDirection.Input)
                     oDataAccessObject.runSQLOledb(strSQL)
                 Else
                     'for save
                     strSQL = "UPDATE tblMail SET Active=@Active,Name=@Name,MailText=@MailText WHERE ID=@ID"
-                    oDataAccessObject.AddOLEDBParameter("@Active", uceView.Checked, DataAccess.OLEDBAccess.OLEDBDataType.OLEDBBoolean, 0, ParameterDirection.Input)
+                    oDataAccessObject.AddOLEDBParameter("@Active", uceActive.Checked, DataAccess.OLEDBAccess.OLEDBDataType.OLEDBBoolean, 0, ParameterDirection.Input)
                     oDataAccessObject.AddOLEDBParameter("@Name", utxtName.Text, DataAccess.OLEDBAccess.OLEDBDataType.OLEDBString, 0, ParameterDirection.Input)
                     oDataAccessObject.AddOLEDBParameter("@MailText", urtbMailText.Value, DataAccess.OLEDBAccess.OLEDBDataType.OLEDBString, 0, ParameterDirection.Input)
                     ' @ID comes last because it is the last placeholder in the UPDATE statement.
@@ -568,7 +568,7 @@ Public Class frmAdd
                     End Try
 
                 'Spell check
-                Case "FullSpellCheck" : uscFont.ShowSpellCheckDialog(Me, urtbMailText)
+                Case "FullSpellCheck" : uscSpellCheck.ShowSpellCheckDialog(Me, urtbMailText)
 
                 'Color Scheme list
                 Case "ColorSchemeList"
@@ -802,7 +802,7 @@ Public Class frmAdd
 
 #Region " Spell Check Events "
 
-    Private Sub uscFont_SpellChecked(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinSpellChecker.SpellCheckedEventArgs) Handles uscFont.SpellChecked
+    Private Sub uscSpellCheck_SpellChecked(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinSpellChecker.SpellCheckedEventArgs) Handles uscSpellCheck.SpellChecked
         ' Carriage returns are removed, so "a" CR LF "b" is stored as "a" LF "b".
         lastCheckedText = e.Text.Replace(vbCr, "")
     End Sub
