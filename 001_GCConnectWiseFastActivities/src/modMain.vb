@@ -40,7 +40,7 @@ Module modMain
             .Add("Settings", AddressOf ShowSettings)
             .Add("Sync Companies", AddressOf SyncCompanies)
 
-            .Add("Exit", AddressOf ExitSettings)
+            .Add("Exit", AddressOf ExitApplication)
         End With
 
 
@@ -91,7 +91,7 @@ Module modMain
         frmConfig.Show()
 
     End Sub
-    Private Sub ExitSettings()
+    Private Sub ExitApplication()
         ' this could be easier but I have left it long enough
         Application.Exit()
         ' Disposing the icon removes it from the tray.
